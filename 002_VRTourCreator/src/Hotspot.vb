@@ -2,7 +2,7 @@
 ''' One clickable hotspot on a panorama. It holds its shape, target, action, size, view and sound
 ''' settings, and an optional custom image.
 ''' </summary>
-<Serializable()> Public Class Hotspot
+<Serializable()> Public Class Hotspot_2
     ''' <summary>
     ''' Keep these numbers fixed. A serialized hotspot stores the numeric value of the action.
     ''' </summary>

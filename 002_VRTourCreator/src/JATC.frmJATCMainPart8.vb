@@ -33,9 +33,9 @@ Partial Public Class frmJATCMain
                 End If
                 ' A link to a map pano shows the map; any other destination loads the pano.
                 If (MyTour.GetPano(CStr(cbxLinkDestPano.SelectedItem)).IsMap) Then
-                    CurrentPano.GetHotspot(CurrentHSID).Action = Hotspot.HotspotAction.showmap
+                    CurrentPano.GetHotspot(CurrentHSID).Action = Hotspot_2.HotspotAction.showmap
                 Else
-                    CurrentPano.GetHotspot(CurrentHSID).Action = Hotspot.HotspotAction.loadpano
+                    CurrentPano.GetHotspot(CurrentHSID).Action = Hotspot_2.HotspotAction.loadpano
                 End If
             Else
                 CurrentPano.GetHotspot(CurrentHSID).LinkedPano = ""
@@ -62,18 +62,18 @@ Partial Public Class frmJATCMain
             Exit Sub
         End If
         ' Compared case-insensitively against the enum name because the combo text is free text.
-        If cbxMoveDir.Text.ToLower = Pano.MovementDir.Pan.ToString.ToLower Then
-            CurrentPano.AutopathMovementDir = Pano.MovementDir.Pan
+        If cbxMoveDir.Text.ToLower = Pano_2.MovementDir.Pan.ToString.ToLower Then
+            CurrentPano.AutopathMovementDir = Pano_2.MovementDir.Pan
         Else
             ' TourTitle carries the output format code set by the format radio handlers ("SPIV"
             ' comes from radSPIV_Click). SPi-V allows only pan movement, so tilt is rejected and
             ' the combo is reset.
             If (MyTour.Settings.General.TourTitle = "SPIV") Then
                 ReportLog.Notify("Auto movement for tilt not allowed with SPi-V. Will be set to pan")
-                cbxMoveDir.Text = Pano.MovementDir.Pan.ToString
+                cbxMoveDir.Text = Pano_2.MovementDir.Pan.ToString
                 Exit Sub
             End If
-            CurrentPano.AutopathMovementDir = Pano.MovementDir.Tilt
+            CurrentPano.AutopathMovementDir = Pano_2.MovementDir.Tilt
         End If
     End Sub
 

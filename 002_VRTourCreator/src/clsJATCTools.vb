@@ -1,5 +1,5 @@
 Imports System.IO
-Imports ctrlPanoDisplay.ctrlPanoDisplay
+Imports VRTourCreator.ctrlPanoDisplay
 ''' <summary>
 ''' This module contains tool functions for general use.
 ''' </summary>
@@ -355,7 +355,7 @@ Public Class clsJATCTools
                         frm.ShowDialog()
 
                     Case "PTV"
-                        Dim frm As New frmSettingsSPIV()
+                        Dim frm As New frmSettingsPTV()
                         frm.ShowDialog()
 
                     Case "FPP"

@@ -233,6 +233,7 @@ Partial Class frmJATCMain
         Me.purePlayerProToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.PTViewerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.flashPanoramaPlayerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.thumbGalleryToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.helpToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
         Me.contextHelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.helpToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem
@@ -2569,7 +2570,7 @@ Partial Class frmJATCMain
         'settingsToolStripMenuItem
         '
         Me.settingsToolStripMenuItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.settingsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem_OutputIndependent, Me.sPiVToolStripMenuItem, Me.purePlayerProToolStripMenuItem, Me.PTViewerToolStripMenuItem, Me.flashPanoramaPlayerToolStripMenuItem})
+        Me.settingsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem_OutputIndependent, Me.sPiVToolStripMenuItem, Me.purePlayerProToolStripMenuItem, Me.PTViewerToolStripMenuItem, Me.flashPanoramaPlayerToolStripMenuItem, Me.thumbGalleryToolStripMenuItem})
         Me.settingsToolStripMenuItem.Name = "settingsToolStripMenuItem"
         Me.settingsToolStripMenuItem.Size = New System.Drawing.Size(58, 20)
         Me.settingsToolStripMenuItem.Text = "Settings"
@@ -2612,6 +2613,14 @@ Partial Class frmJATCMain
         Me.flashPanoramaPlayerToolStripMenuItem.Size = New System.Drawing.Size(188, 22)
         Me.flashPanoramaPlayerToolStripMenuItem.Text = "FlashPanoramaPlayer"
         AddHandler Me.flashPanoramaPlayerToolStripMenuItem.Click, AddressOf Me.FlashPanoramaPlayerToolStripMenuItemClick
+        '
+        'thumbGalleryToolStripMenuItem
+        '
+        Me.thumbGalleryToolStripMenuItem.Name = "thumbGalleryToolStripMenuItem"
+        Me.thumbGalleryToolStripMenuItem.Size = New System.Drawing.Size(188, 22)
+        Me.thumbGalleryToolStripMenuItem.Text = "Thumb gallery"
+        Me.thumbGalleryToolStripMenuItem.ToolTipText = "Settings for the thumbnail gallery"
+        AddHandler Me.thumbGalleryToolStripMenuItem.Click, AddressOf Me.ThumbGalleryToolStripMenuItemClick
         '
         'helpToolStripMenuItem1
         '

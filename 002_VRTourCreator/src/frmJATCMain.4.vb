@@ -317,28 +317,28 @@ Partial Public Class frmJATCMain
                     clsJATCTools.CopySystemFiles2Output(m_CtrlKeyIsPressed, False, "")
                     If radPurePlayer.Checked Then
                         ' (re)write files (fresh) to output directory
-                        Call Me.IVP.WritePanorama(CurrentPano)
-                        Me.IVP.WriteMainHTML(Me.MyTour, Me.CurrentPanoID, "", "")
+                        Call IVP.WritePanorama(CurrentPano)
+                        IVP.WriteMainHTML(Me.MyTour, Me.CurrentPanoID, "", "")
                         Me.AxWebBrowser_Prv.Navigate(System.IO.Path.Combine(Me.MyTour.Settings.General.Basedir, Me.MyTour.Settings.General.Startpage))
                     ElseIf radPurePlayerPro.Checked Then
                         ' (re)write files (fresh) to output directory
-                        Call Me.IVPPro.WritePanorama(CurrentPano)
-                        Me.IVPPro.WriteMainHTML(Me.MyTour, Me.CurrentPanoID, "", "")
+                        Call IVPPro.WritePanorama(CurrentPano)
+                        IVPPro.WriteMainHTML(Me.MyTour, Me.CurrentPanoID, "", "")
                         Me.AxWebBrowser_Prv.Navigate(System.IO.Path.Combine(Me.MyTour.Settings.General.Basedir, Me.MyTour.Settings.General.Startpage))
                     ElseIf radSPIV.Checked Then
-                        Call Me.SPIV.WriteMainXML(Me.MyTour, Me.CurrentPanoID)
-                        Call Me.SPIV.WriteMainHTML(Me.MyTour, Me.CurrentPanoID, "", "")
+                        Call SPIV.WriteMainXML(Me.MyTour, Me.CurrentPanoID)
+                        Call SPIV.WriteMainHTML(Me.MyTour, Me.CurrentPanoID, "", "")
                         If Me.MyTour.Settings.Gallery.CreateGallery Then
                             Dim gallery As New clsThumbGallery()
                             gallery.Create(Me.MyTour)
                         End If
                         Me.AxWebBrowser_Prv.Navigate(System.IO.Path.Combine(Me.MyTour.Settings.General.Basedir, Me.MyTour.Settings.General.Startpage))
                     ElseIf radPTviewer.Checked Then
-                        Call Me.PTViewer.WriteMainHTML(Me.MyTour, Me.CurrentPanoID, "", "", "")
+                        Call PTViewer.WriteMainHTML(Me.MyTour, Me.CurrentPanoID, "", "", "")
                         Me.AxWebBrowser_Prv.Navigate(System.IO.Path.Combine(Me.MyTour.Settings.General.Basedir, Me.MyTour.Settings.General.Startpage))
                     ElseIf radFPP.Checked Then
-                        Call Me.FPP.WriteMainXML(Me.MyTour, Me.CurrentPanoID)
-                        Call Me.FPP.WriteMainHTML(Me.MyTour, Me.CurrentPanoID, "", "")
+                        Call FPP.WriteMainXML(Me.MyTour, Me.CurrentPanoID)
+                        Call FPP.WriteMainHTML(Me.MyTour, Me.CurrentPanoID, "", "")
                         If Me.MyTour.Settings.Gallery.CreateGallery Then
                             Dim gallery As New clsThumbGallery()
                             gallery.Create(Me.MyTour)

@@ -69,9 +69,9 @@ Partial Public Class frmJATCMain
         txlHSLinkTarget.Enabled = radLinkToHTML.Checked 'Target of the link (frame, window later..)
         If CurrentHSID > -1 Then
             If radLinkToPano.Checked = True Then
-                CurrentPano.GetHotspot(CurrentHSID).Action = Hotspot.HotspotAction.loadpano
+                CurrentPano.GetHotspot(CurrentHSID).Action = Hotspot_2.HotspotAction.loadpano
             Else
-                CurrentPano.GetHotspot(CurrentHSID).Action = Hotspot.HotspotAction.open
+                CurrentPano.GetHotspot(CurrentHSID).Action = Hotspot_2.HotspotAction.open
             End If
         End If
     End Sub
@@ -172,7 +172,7 @@ Partial Public Class frmJATCMain
                     cbxMoveDir.Text = CurrentPano.AutopathMovementDir.ToString 'left or right
 
                     txlPanoTitel.Text = CurrentPano.Titel
-                    If CurrentPano.Projection = Pano.ProjectionType.panoSphere Then
+                    If CurrentPano.Projection = Pano_2.ProjectionType.panoSphere Then
                         radEquirect.Checked = True
                     Else
                         radCylindrical.Checked = True

@@ -140,6 +140,7 @@ Public Partial Class frmJATCMain
     Private contextHelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Private tbxMessage As System.Windows.Forms.TextBox
     Private flashPanoramaPlayerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private thumbGalleryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Private helpToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend radFPP As System.Windows.Forms.RadioButton
     Private pBoxPanTiltHelp As System.Windows.Forms.PictureBox

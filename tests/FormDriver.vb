@@ -1,0 +1,33 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the main form as a user would: reads its controls and raises their events through
+''' the controls' own On... methods, so the form's wiring is part of every test.
+''' </summary>
+Public Module FormDriver
+    Private Const AnyMember As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+
+    Public Function Ctl(Of T)(ByVal owner As Object, ByVal name As String) As T
+        Return CType(owner.GetType().GetField(name, AnyMember).GetValue(owner), T)
+    End Function
+
+    ''' <summary>
+    ''' Raises an event of a control, e.g. Raise(button, "Click", EventArgs.Empty).
+    ''' </summary>
+    Public Sub Raise(ByVal c As Control, ByVal eventName As String, ByVal e As EventArgs)
+        Dim t As Type = c.GetType()
+        Dim m As MethodInfo = Nothing
+        While m Is Nothing
+            m = t.GetMethod("On" & eventName, AnyMember Or BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        m.Invoke(c, New Object() {e})
+    End Sub
+
+    ''' <summary>
+    ''' Calls a private method of the form, for handlers no control event reaches in a test.
+    ''' </summary>
+    Public Function CallPrivate(ByVal owner As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return owner.GetType().GetMethod(name, AnyMember, Nothing, Type.GetTypeArray(args), Nothing).Invoke(owner, args)
+    End Function
+End Module
