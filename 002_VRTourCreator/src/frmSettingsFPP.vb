@@ -48,8 +48,9 @@ Public Partial Class frmSettingsFPP
             folderBrowserDialog1.Description = "FlashPanoramaPlayer resource folder"
             folderBrowserDialog1.ShowNewFolderButton = False
             If folderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                ' Kept in the field only; OK writes it to the settings.
+                ' As in the sibling dialogs, the folder is saved at once, not on OK.
                 txtFPPPlugin.Text = folderBrowserDialog1.SelectedPath.Replace("\", "/")
+                frmJATCMain.MyTour.Settings.FPP.FPPPlugin = txtFPPPlugin.Text
             End If
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & ControlChars.NewLine & ex.StackTrace.ToString)
@@ -57,18 +58,12 @@ Public Partial Class frmSettingsFPP
     End Sub
 
     Private Sub btnCopyFPPResources_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim storedPlugin As String = frmJATCMain.MyTour.Settings.FPP.FPPPlugin
         Try
             ' The log is cleared first so it shows only the messages from this copy.
             frmJATCMain.ReportLog.Clear()
-            ' The copy reads the folder from the settings, so the folder shown here is lent to
-            ' them for the copy only. The stored folder is put back below; OK keeps the new one.
-            frmJATCMain.MyTour.Settings.FPP.FPPPlugin = txtFPPPlugin.Text
             If clsJATCTools.CopySystemFiles2Output(True, False, "FPP") Then frmJATCMain.ReportLog.Insert("All files in resource folder copied to basedir")
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & ControlChars.NewLine & ex.StackTrace.ToString)
-        Finally
-            frmJATCMain.MyTour.Settings.FPP.FPPPlugin = storedPlugin
         End Try
     End Sub
 

@@ -51,8 +51,9 @@ Public Partial Class frmSettingsSPIV
             folderBrowserDialog1.Description = "SPi-V resource folder"
             folderBrowserDialog1.ShowNewFolderButton = False
             If folderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                ' Kept in the field only; OK writes it to the settings.
+                ' As in the sibling dialogs, the folder is saved at once, not on OK.
                 txtSPIVPlugin.Text = folderBrowserDialog1.SelectedPath.Replace("\", "/")
+                frmJATCMain.MyTour.Settings.SPIV.SPIVPlugin = txtSPIVPlugin.Text
             End If
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & ControlChars.NewLine & ex.StackTrace.ToString)
@@ -60,18 +61,12 @@ Public Partial Class frmSettingsSPIV
     End Sub
 
     Private Sub btnCopySPIVResources_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim storedPlugin As String = frmJATCMain.MyTour.Settings.SPIV.SPIVPlugin
         Try
             ' The log is cleared first so it shows only the messages from this copy.
             frmJATCMain.ReportLog.Clear()
-            ' The copy reads the folder from the settings, so the folder shown here is lent to
-            ' them for the copy only. The stored folder is put back below; OK keeps the new one.
-            frmJATCMain.MyTour.Settings.SPIV.SPIVPlugin = txtSPIVPlugin.Text
             If clsJATCTools.CopySystemFiles2Output(True, False, "SPIV") Then frmJATCMain.ReportLog.Insert("All files in resource folder copied to basedir")
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & ControlChars.NewLine & ex.StackTrace.ToString)
-        Finally
-            frmJATCMain.MyTour.Settings.SPIV.SPIVPlugin = storedPlugin
         End Try
     End Sub
 
