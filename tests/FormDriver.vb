@@ -31,3 +31,27 @@ Public Module FormDriver
         Return owner.GetType().GetMethod(name, AnyMember, Nothing, Type.GetTypeArray(args), Nothing).Invoke(owner, args)
     End Function
 End Module
+
+''' <summary>
+''' Answers the modal windows (message boxes, dialogs) that a job opens, as a user closing them
+''' would: while it lives, every open window but the main form is closed, and its type noted.
+''' </summary>
+Public Class ModalCloser
+    Implements IDisposable
+    Private WithEvents m_Timer As New Timer With {.Interval = 300, .Enabled = True}
+    Public ReadOnly Seen As New List(Of String)
+
+    Private Sub m_Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_Timer.Tick
+        For Each frm As Form In Application.OpenForms
+            If Not TypeOf frm Is frmJATCMain Then
+                Seen.Add(frm.GetType().Name)
+                frm.Close()
+                Exit For
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_Timer.Dispose()
+    End Sub
+End Class

@@ -89,7 +89,7 @@ Public Class clsJATCTools
                 Dim i As Integer
 
                 For i = 0 To subDir.GetUpperBound(0)
-                    Dim n As Integer = subDir(i).LastIndexOf("\")
+                    Dim n As Integer = subDir(i).LastIndexOfAny("\/".ToCharArray)
                     Dim s As String = subDir(i).Substring(n + 1, subDir(i).Length - (n + 1))
 
                     ' Skip hidden directories
@@ -112,7 +112,7 @@ Public Class clsJATCTools
         For i2 = 0 To files.GetUpperBound(0)
             ' Skip hidden files
             If (Path.GetFileName(files(i2)).StartsWith(".") = False) Then
-                Dim n As Integer = files(i2).LastIndexOf("\")
+                Dim n As Integer = files(i2).LastIndexOfAny("\/".ToCharArray)
                 Dim s As String = files(i2).Substring(n + 1, files(i2).Length - (n + 1))
 
                 Try
