@@ -19,3 +19,38 @@ Public Class StartTests
         End Using
     End Sub
 End Class
+
+''' <summary>
+''' J20 and J21: settings written on close and read at the next start; log viewer and about box.
+''' </summary>
+Public Class SessionTests
+    <Fact>
+    Public Sub SettingsWrittenOnCloseAreReadAtNextStart()
+        Dim settingsFile As String = Path.Combine(Application.StartupPath, "jatc.srl")
+        Dim shipped As String = File.ReadAllText(settingsFile)
+        Try
+            Using f As New frmJATCMain()
+                f.Show()
+                f.txlStartseite.Text = "tour.html"
+                Raise(f.txlStartseite, "Leave", EventArgs.Empty)
+                f.Close()
+            End Using
+            Using f As New frmJATCMain()
+                f.Show()
+                Assert.Equal("tour.html", f.txlStartseite.Text)
+            End Using
+        Finally
+            File.WriteAllText(settingsFile, shipped)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogViewerAndAboutBoxOpen()
+        Using f As New frmJATCMain(), closer As New ModalCloser()
+            f.Show()
+            Raise(Ctl(Of TextBox)(f, "tbxMessage"), "MouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))
+            Raise(f.picBox_Logo, "Click", EventArgs.Empty)
+            Assert.Equal(New String() {"frmLogViewer", "FormInfo"}, closer.Seen.ToArray())
+        End Using
+    End Sub
+End Class
