@@ -85,9 +85,9 @@ Public Class ImageProcessor
                 For x = 0 To pInputBitmap.Width - (u + 1)
                     For lngPosX = 0 To u
                         For lngPosY = 0 To u
-                            lngRedHold = lngRedHold + pInputBitmap.GetPixel(x + lngPosX, y + lngPosY).R
-                            lngGreenHold = lngGreenHold + pInputBitmap.GetPixel(x + lngPosX, y + lngPosY).G
-                            lngBlueHold = lngBlueHold + pInputBitmap.GetPixel(x + lngPosX, y + lngPosY).B
+                            lngRedHold = lngRedHold + pInputBitmap.GetPixel(x + lngPosX, y + lngPosY).R * pKernel(lngPosX)(lngPosY)
+                            lngGreenHold = lngGreenHold + pInputBitmap.GetPixel(x + lngPosX, y + lngPosY).G * pKernel(lngPosX)(lngPosY)
+                            lngBlueHold = lngBlueHold + pInputBitmap.GetPixel(x + lngPosX, y + lngPosY).B * pKernel(lngPosX)(lngPosY)
                         Next
                     Next
 

@@ -530,7 +530,7 @@ Partial Public Class frmJATCMain
                     tBarContrast.Enabled = False
                     chkAutoBlendMask.Enabled = True
                     btnADRLoadDarkImage.Enabled = True
-                    btnADRLoadMaskImage.Enabled = Not chkAutoBlendMask.Enabled
+                    btnADRLoadMaskImage.Enabled = Not chkAutoBlendMask.Checked
                     btnADRSaveBlendMask.Enabled = False
                     btnADRMaskReset.Enabled = True
                     btnADRBlurMean.Enabled = True

@@ -153,6 +153,7 @@ Partial Class frmJATCMain
         Me.label18 = New System.Windows.Forms.Label
         Me.label14 = New System.Windows.Forms.Label
         Me.btnADRBlurMean = New System.Windows.Forms.Button
+        Me.btnADRBlurGauss = New System.Windows.Forms.Button
         Me.btnADRMaskReset = New System.Windows.Forms.Button
         Me.txtADRMin = New System.Windows.Forms.TextBox
         Me.label15 = New System.Windows.Forms.Label
@@ -1702,6 +1703,7 @@ Partial Class frmJATCMain
         Me.TabPanoADR.Controls.Add(Me.label18)
         Me.TabPanoADR.Controls.Add(Me.label14)
         Me.TabPanoADR.Controls.Add(Me.btnADRBlurMean)
+        Me.TabPanoADR.Controls.Add(Me.btnADRBlurGauss)
         Me.TabPanoADR.Controls.Add(Me.btnADRMaskReset)
         Me.TabPanoADR.Controls.Add(Me.txtADRMin)
         Me.TabPanoADR.Controls.Add(Me.label15)
@@ -1846,6 +1848,16 @@ Partial Class frmJATCMain
         Me.ToolTip1.SetToolTip(Me.btnADRBlurMean, "Apply additional blur on mask")
         Me.btnADRBlurMean.UseVisualStyleBackColor = True
         AddHandler Me.btnADRBlurMean.Click, AddressOf Me.BtnADRBlurMeanClick
+        '
+        'btnADRBlurGauss
+        '
+        Me.btnADRBlurGauss.Location = New System.Drawing.Point(394, 81)
+        Me.btnADRBlurGauss.Name = "btnADRBlurGauss"
+        Me.btnADRBlurGauss.Size = New System.Drawing.Size(26, 23)
+        Me.btnADRBlurGauss.TabIndex = 5
+        Me.ToolTip1.SetToolTip(Me.btnADRBlurGauss, "Apply additional Gauss blur on mask")
+        Me.btnADRBlurGauss.UseVisualStyleBackColor = True
+        AddHandler Me.btnADRBlurGauss.Click, AddressOf Me.BtnADRBlurGaussClick
         '
         'btnADRMaskReset
         '

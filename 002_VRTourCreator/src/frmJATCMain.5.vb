@@ -256,6 +256,7 @@ Partial Public Class frmJATCMain
                     txtADRMax.Text = CurrentPano.ADRMax
                     txtADRMin.Text = CurrentPano.ADRMin
                     txtADRMaxStep.Text = CurrentPano.ADRMaxStep
+                    txtADRStepIncrease.Text = CurrentPano.ADRStepincrease
                     ' The contrast slider is not stored per pano and is reset to 10 each time.
                     tBarContrast.Value = 10
                     cbxADRDistribution.Text = CurrentPano.ADRDistribution

@@ -95,15 +95,16 @@ Partial Public Class frmJATCMain
 	End Sub
 
 	Public Sub ChkApplyADRClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+		If Not CurrentPano Is Nothing Then CurrentPano.ApplyADR = sender.checked
 		If sender.checked Then
 			PicBoxADRDarkImage.Enabled = True
 			PicBoxADRMask.Enabled = True
 			tBarContrast.Enabled = False
 			chkAutoBlendMask.Enabled = True
 			btnADRLoadDarkImage.Enabled = True
-			' This reads chkAutoBlendMask.Enabled, which was set just above. So the load button
-			' always starts disabled here, and ChkAutoBlendMaskClick toggles it later.
-			btnADRLoadMaskImage.Enabled = Not chkAutoBlendMask.Enabled
+			' The load button is on only while the auto blend mask is off; ChkAutoBlendMaskClick
+			' toggles it later.
+			btnADRLoadMaskImage.Enabled = Not chkAutoBlendMask.Checked
 			btnADRSaveBlendMask.Enabled = False
 			btnADRMaskReset.Enabled = True
 			btnADRBlurMean.Enabled = True

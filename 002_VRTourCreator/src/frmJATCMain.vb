@@ -175,6 +175,7 @@ Public Partial Class frmJATCMain
     Private label2 As System.Windows.Forms.Label
     Private label13 As System.Windows.Forms.Label
     Private btnADRBlurMean As System.Windows.Forms.Button
+    Private btnADRBlurGauss As System.Windows.Forms.Button
     Private btnADRLoadMaskImage As System.Windows.Forms.Button
     Private PicBoxADRDarkImage As System.Windows.Forms.PictureBox
     Private PicBoxADRMask As System.Windows.Forms.PictureBox
