@@ -120,7 +120,7 @@ Class IVP
     End Function
 
     ''' <summary>
-    ''' Writes one panorama's XML file next to its image. This holds the projection, hotspots,
+    ''' Writes one panorama's XML file into Basedir. This holds the projection, hotspots,
     ''' camera entry point, limits and autopath, plus an optional floor overlay. Returns False on
     ''' any error.
     ''' </summary>
@@ -155,13 +155,7 @@ Class IVP
             frmJATCMain.ReportLog.Append("Writing pano: " & p.XMLFile)
             imgProcessor = New ImageProcessor
             ProjEnc = System.Text.Encoding.GetEncoding("ISO-8859-1")
-            ' Panoramas with a SubPath are written into that subfolder of Basedir.
-            If p.SubPath <> "" Then
-                myfilename = IO.Path.Combine(p.Parent.Settings.General.Basedir, p.SubPath)
-            Else
-                myfilename = p.Parent.Settings.General.Basedir
-            End If
-            myfilename = IO.Path.Combine(myfilename, p.XMLFile)
+            myfilename = IO.Path.Combine(p.Parent.Settings.General.Basedir, p.XMLFile)
             stream = New System.Xml.XmlTextWriter(myfilename, ProjEnc)
             'write declaration with encoding
             With stream
@@ -204,11 +198,7 @@ Class IVP
                 End If
 
                 .WriteStartElement("image")
-                If p.SubPath <> "" Then
-                    .WriteAttributeString("file", p.SubPath & "/" & p.ImageFile)
-                Else
-                    .WriteAttributeString("file", p.ImageFile)
-                End If
+                .WriteAttributeString("file", p.ImageFile)
                 ' The preview file is created under Basedir. The preview attribute is only written
                 ' when the existence check finds it.
                 If p.Parent.Settings.General.CreatePreviewImages Then ' Generate preview images
@@ -219,8 +209,8 @@ Class IVP
                     pvimg = pvimg.Replace("\", "/")
                     imgProcessor.CreatePreviewImage(ogimg, fiName, p.Parent.Settings.General.PreviewSizeInPercent)
 
-                    If System.IO.File.Exists(pvimg) Then
-                        .WriteAttributeString("preview", "prv_" & p.ImageFile)
+                    If System.IO.File.Exists(fiName) Then
+                        .WriteAttributeString("preview", pvimg)
                     End If
                 End If
                 .WriteEndElement()
@@ -277,7 +267,7 @@ Class IVP
                                 .WriteElementString("text", p.GetHotspot(hindex).Titel)
                             End If
                             'Add onclick
-                            If p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.loadpano Then
+                            If p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.loadpano Or p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.showmap Then
                                 mypanoTitel = p.GetHotspot(hindex).LinkedPano
                                 ' With no linked panorama the click calls loadpano() without
                                 ' arguments.
@@ -314,8 +304,7 @@ Class IVP
                             If p.GetHotspot(hindex).Titel <> "" Then
                                 .WriteElementString("text", p.GetHotspot(hindex).Titel)
                             End If
-                            ' Polygon hotspots treat showmap like loadpano, while point hotspots
-                            ' write no click action for showmap.
+                            ' Polygon hotspots, like point hotspots, treat showmap like loadpano.
                             If p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.loadpano Or p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.showmap Then
                                 myheadline = p.GetHotspot(hindex).LinkedPano
                                 If myheadline = "" Then
@@ -345,9 +334,9 @@ Class IVP
                     .WriteStartElement("autopath")
                     .WriteStartElement("move")
                     If p.AutopathMovementDir = Pano_2.MovementDir.Pan Then
-                        .WriteAttributeString("pan", p.AutopathMovement.ToString)
+                        .WriteAttributeString("pan", p.AutopathMovement.ToString("0.0", nfi))
                     Else
-                        .WriteAttributeString("tilt", p.AutopathMovement.ToString)
+                        .WriteAttributeString("tilt", p.AutopathMovement.ToString("0.0", nfi))
                     End If
                     .WriteEndElement()
                     .WriteEndElement()
@@ -383,14 +372,6 @@ Class IVP
                 .WriteAttributeString("lockZenithNadir", "false")
 
                 .WriteEndElement()
-                If p.Autopath Then
-                    .WriteStartElement("autopath")
-                    .WriteStartElement("move")
-                    ' Here the attribute name is the name of the AutopathMovementDir value.
-                    .WriteAttributeString(p.AutopathMovementDir.ToString, p.AutopathMovement)
-                    .WriteEndElement()
-                    .WriteEndElement()
-                End If
 
                 .WriteEndElement() '/cam
                 Dim fi As FlatImage

@@ -196,7 +196,6 @@ Class IVPPro
         Dim s As String
         Dim f, g As Double
         Dim sizci As System.Drawing.Size
-        Dim sizHS As SizeF
         Dim i As Integer
         Dim ptHS As System.Drawing.Point
         Dim xmlNamespaceManager As XmlNamespaceManager
@@ -274,13 +273,9 @@ Class IVPPro
             sizci = bmp.Size
             bmp.Dispose()
 
-            ' Calculate the hotspot size inside the layer in pixel.
-            sizHS.Width = sizci.Width * (360 / p.ImgSize.Width)
-            sizHS.Height = sizci.Height * (360 / p.ImgSize.Width)
-
             ' the given position for the hotspot may be points to its middle. 
-            f = p.MapPositionIVP.X - sizHS.Width / 6
-            g = p.MapPositionIVP.Y - sizHS.Height / 2
+            f = p.MapPositionIVP.X - sizci.Width / 6
+            g = p.MapPositionIVP.Y - sizci.Height / 2
 
             For i = 0 To p.NoOfHotspots - 1
                 ' Only the first point of each hotspot's shape is used, so every shape needs at
@@ -355,7 +350,7 @@ Class IVPPro
 
 #Region "Create Pano XML File"
     ''' <summary>
-    ''' Writes Basedir\SubPath\XMLFile with projection, hotspots, camera, optional autopath and an
+    ''' Writes Basedir\XMLFile with projection, hotspots, camera, optional autopath and an
     ''' optional floor or roof image. The element nesting depends on the matching WriteEndElement
     ''' calls below.
     ''' </summary>
@@ -382,12 +377,7 @@ Class IVPPro
             ImgProcessor = New ImageProcessor
             enc = System.Text.Encoding.GetEncoding("ISO-8859-1")
 
-            If p.SubPath <> "" Then
-                sf = Path.Combine(p.Parent.Settings.General.Basedir, p.SubPath)
-            Else
-                sf = p.Parent.Settings.General.Basedir
-            End If
-            sf = Path.Combine(sf, p.XMLFile)
+            sf = Path.Combine(p.Parent.Settings.General.Basedir, p.XMLFile)
             xmlWriter = New XmlTextWriter(sf, enc)
 
             With xmlWriter
@@ -436,13 +426,7 @@ Class IVPPro
                 End If
 
                 .WriteStartElement("image")
-                If p.SubPath <> "" Then
-                    ' Paths inside the XML are joined with "/", because the viewer resolves them
-                    ' relative to the XML file.
-                    .WriteAttributeString("file", p.SubPath & "/" & p.ImageFile)
-                Else
-                    .WriteAttributeString("file", p.ImageFile)
-                End If
+                .WriteAttributeString("file", p.ImageFile)
                 If p.Parent.Settings.General.CreatePreviewImages Then
                     Dim relimg As String
                     Dim absimg As String
@@ -453,10 +437,8 @@ Class IVPPro
                     prvimgcomplpath = Path.Combine(p.SubPath, "prv_" & p.BaseImageFile)
                     prvimgcomplpath = prvimgcomplpath.Replace("\", "/")
                     ImgProcessor.CreatePreviewImage(relimg, absimg, p.Parent.Settings.General.PreviewSizeInPercent)
-                    ' prvimgcomplpath is relative, so File.Exists resolves it against the process
-                    ' working directory.
-                    If File.Exists(prvimgcomplpath) Then
-                        .WriteAttributeString("preview", "prv_" & p.ImageFile)
+                    If File.Exists(absimg) Then
+                        .WriteAttributeString("preview", prvimgcomplpath)
                     End If
                 End If
 
@@ -520,6 +502,8 @@ Class IVPPro
                                 sTarget = p.GetHotspot(i).Target
                                 sLink = p.GetHotspot(i).LinkedFile
                                 .WriteElementString("mouseClick", "open(""" & sLink & """,""" & sTarget & """ );")
+                            ElseIf p.GetHotspot(i).Action = Hotspot_2.HotspotAction.showmap Then
+                                .WriteElementString("mouseClick", "gui(""togglemap()"");")
                             End If
                             .WriteEndElement()
                         Else
@@ -605,9 +589,9 @@ Class IVPPro
                 If p.Autopath = True Then    '<autopath>
                     .WriteStartElement("autopath")
                     .WriteStartElement("move")
-                    ' The attribute name is the enum member's name, so renaming an
-                    ' AutopathMovementDir member changes the XML.
-                    .WriteAttributeString(p.AutopathMovementDir.ToString(), p.AutopathMovement)
+                    ' The attribute name is the enum member's name in lower case ("pan" or "tilt"),
+                    ' so renaming an AutopathMovementDir member changes the XML.
+                    .WriteAttributeString(p.AutopathMovementDir.ToString().ToLower(), p.AutopathMovement.ToString("0.0", nfi))
                     .WriteEndElement()
                     .WriteEndElement()                 '</autopath>
                 End If
@@ -637,7 +621,7 @@ Class IVPPro
                         flatSize = bmpflat.Size
                         bmpflat.Dispose()
                         ' The ratio is width / height, and an unreadable image falls back to 1.0.
-                        ' An 800 x 400 image with Size 40 gives pan ±20.0 and tilt ±40.0.
+                        ' An 800 x 400 image with Size 40 gives pan ±20.0 and tilt ±10.0.
                         ratio = flatSize.Width / flatSize.Height
                     Catch ex As Exception
                         ratio = 1.0
@@ -647,7 +631,7 @@ Class IVPPro
                     .WriteAttributeString("layer", "2")
                     .WriteAttributeString("pan", (fi.Pan * -1).ToString("0.0", nfi))
                     .WriteAttributeString("tilt", fi.Tilt.ToString("0.0", nfi))
-                    .WriteAttributeString("rolll", fi.Roll.ToString("0.0", nfi))
+                    .WriteAttributeString("roll", fi.Roll.ToString("0.0", nfi))
                     .WriteStartElement("image")
                     .WriteAttributeString("file", fi.NadirFile)
                     .WriteEndElement()
@@ -655,23 +639,23 @@ Class IVPPro
                     .WriteStartElement("rectangle")
                     .WriteStartElement("vertex")
                     .WriteAttributeString("pan", (fi.Size / 2).ToString("0.0", nfi))
-                    .WriteAttributeString("tilt", (fi.Size / 2 * ratio).ToString("0.0", nfi))
+                    .WriteAttributeString("tilt", (fi.Size / 2 / ratio).ToString("0.0", nfi))
                     .WriteEndElement()
 
                     .WriteStartElement("vertex")
                     ' Negative values are formed by prefixing "-" to the formatted positive value.
                     .WriteAttributeString("pan", "-" & (fi.Size / 2).ToString("0.0", nfi))
-                    .WriteAttributeString("tilt", (fi.Size / 2 * ratio).ToString("0.0", nfi))
+                    .WriteAttributeString("tilt", (fi.Size / 2 / ratio).ToString("0.0", nfi))
                     .WriteEndElement()
 
                     .WriteStartElement("vertex")
                     .WriteAttributeString("pan", "-" & (fi.Size / 2).ToString("0.0", nfi))
-                    .WriteAttributeString("tilt", "-" & (fi.Size / 2 * ratio).ToString("0.0", nfi))
+                    .WriteAttributeString("tilt", "-" & (fi.Size / 2 / ratio).ToString("0.0", nfi))
                     .WriteEndElement()
 
                     .WriteStartElement("vertex")
                     .WriteAttributeString("pan", (fi.Size / 2).ToString("0.0", nfi))
-                    .WriteAttributeString("tilt", "-" & (fi.Size / 2 * ratio).ToString("0.0", nfi))
+                    .WriteAttributeString("tilt", "-" & (fi.Size / 2 / ratio).ToString("0.0", nfi))
                     .WriteEndElement()
 
                     .WriteEndElement()
@@ -686,22 +670,22 @@ Class IVPPro
 
                     .WriteStartElement("vertex")
                     .WriteAttributeString("pan", (fi.Size / 2).ToString("0.0", nfi))
-                    .WriteAttributeString("tilt", (fi.Size / 2 * ratio).ToString("0.0", nfi))
+                    .WriteAttributeString("tilt", (fi.Size / 2 / ratio).ToString("0.0", nfi))
                     .WriteEndElement()
 
                     .WriteStartElement("vertex")
                     .WriteAttributeString("pan", "-" & (fi.Size / 2).ToString("0.0", nfi))
-                    .WriteAttributeString("tilt", (fi.Size / 2 * ratio).ToString("0.0", nfi))
+                    .WriteAttributeString("tilt", (fi.Size / 2 / ratio).ToString("0.0", nfi))
                     .WriteEndElement()
 
                     .WriteStartElement("vertex")
                     .WriteAttributeString("pan", "-" & (fi.Size / 2).ToString("0.0", nfi))
-                    .WriteAttributeString("tilt", "-" & (fi.Size / 2 * ratio).ToString("0.0", nfi))
+                    .WriteAttributeString("tilt", "-" & (fi.Size / 2 / ratio).ToString("0.0", nfi))
                     .WriteEndElement()
 
                     .WriteStartElement("vertex")
                     .WriteAttributeString("pan", (fi.Size / 2).ToString("0.0", nfi))
-                    .WriteAttributeString("tilt", "-" & (fi.Size / 2 * ratio).ToString("0.0", nfi))
+                    .WriteAttributeString("tilt", "-" & (fi.Size / 2 / ratio).ToString("0.0", nfi))
                     .WriteEndElement()
                     .WriteEndElement()
 

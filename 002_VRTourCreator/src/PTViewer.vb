@@ -256,6 +256,9 @@ Class PTViewer
             If Not p.GetHotspot(i).UseDefaultImage Then
                 sImgHS = p.GetHotspot(i).HSImage.BaseImg
                 sHSColor = p.GetHotspot(i).HSImage.BaseColorHex
+            ElseIf p.IsMap Then
+                sImgHS = p.Parent.MapHotspotImageDefault.BaseImg
+                sHSColor = p.Parent.MapHotspotImageDefault.BaseColorHex
             Else
                 sImgHS = p.Parent.HotspotImageDefault.BaseImg
                 sHSColor = p.Parent.HotspotImageDefault.BaseColorHex
@@ -294,7 +297,7 @@ Class PTViewer
                     Dim sTarget, sFile As String
                     sTarget = p.GetHotspot(i).Target
                     sFile = p.GetHotspot(i).LinkedFile
-                    sHS &= " u'" & sFile & " target=""" & sTarget & """"
+                    sHS &= " u'" & sFile & "' t'" & sTarget & "'"
                 End If
             Else
                 ' ...  more complex shape
