@@ -65,10 +65,8 @@ Partial Public Class frmJATCMain
         If cbxMoveDir.Text.ToLower = Pano_2.MovementDir.Pan.ToString.ToLower Then
             CurrentPano.AutopathMovementDir = Pano_2.MovementDir.Pan
         Else
-            ' TourTitle carries the output format code set by the format radio handlers ("SPIV"
-            ' comes from radSPIV_Click). SPi-V allows only pan movement, so tilt is rejected and
-            ' the combo is reset.
-            If (MyTour.Settings.General.TourTitle = "SPIV") Then
+            ' SPi-V allows only pan movement, so tilt is rejected and the combo is reset.
+            If (MyTour.Settings.General.OutputFormat = "SPIV") Then
                 ReportLog.Notify("Auto movement for tilt not allowed with SPi-V. Will be set to pan")
                 cbxMoveDir.Text = Pano_2.MovementDir.Pan.ToString
                 Exit Sub
@@ -323,9 +321,6 @@ Partial Public Class frmJATCMain
             txtLinkNadirHTML.Enabled = True
             cbxLinkNadirPano.Enabled = True
             chkKeepOriented.Enabled = True
-            ' TourTitle and OutputFormat both get the same format code;
-            ' cbxMoveDir_SelectedValueChanged tests TourTitle.
-            MyTour.Settings.General.TourTitle = "SPIV"
             MyTour.Settings.General.OutputFormat = "SPIV"
             btnMakeTour.Text = "create tour for SPi-V"
 
@@ -349,6 +344,7 @@ Partial Public Class frmJATCMain
                         If MyTour.NoOfPanos > 0 Then
                             ReportLog.Notify("Sorry, can't change output format to SPi-V." & vbNewLine & "Tour has panos and basedir ends not with 'dswmedia'")
                             radPurePlayerPro.Checked = True
+                            radPurePlayerPro_Click(sender, e)
                             Exit Sub
                         End If
                         result = MsgBox("Basedir MUST end with folder named 'dswmedia'" & vbNewLine & "Subfolder 'dswmedia' will be created and set as basedir", MsgBoxStyle.OkCancel, "Basedir of SPi-V tour")
@@ -386,7 +382,6 @@ Partial Public Class frmJATCMain
                 txtLinkNadirHTML.Enabled = False
                 cbxLinkNadirPano.Enabled = False
                 chkKeepOriented.Enabled = False
-                MyTour.Settings.General.TourTitle = "IVP"
                 MyTour.Settings.General.OutputFormat = "IVP"
                 btnMakeTour.Text = "create tour for PurePlayer"
                 TabPanoADR.Enabled = False
@@ -416,7 +411,6 @@ Partial Public Class frmJATCMain
                 txtLinkNadirHTML.Enabled = True
                 cbxLinkNadirPano.Enabled = True
                 chkKeepOriented.Enabled = False
-                MyTour.Settings.General.TourTitle = "IVPPRO"
                 MyTour.Settings.General.OutputFormat = "IVPPRO"
                 btnMakeTour.Text = "create tour for PurePlayerPro"
                 TabPanoADR.Enabled = False
@@ -445,7 +439,6 @@ Partial Public Class frmJATCMain
                 txtLinkNadirHTML.Enabled = False
                 cbxLinkNadirPano.Enabled = False
                 chkKeepOriented.Enabled = False
-                MyTour.Settings.General.TourTitle = "PTV"
                 MyTour.Settings.General.OutputFormat = "PTV"
                 btnMakeTour.Text = "create tour for PTViewer"
                 TabPanoADR.Enabled = False
@@ -474,7 +467,6 @@ Partial Public Class frmJATCMain
                 txtLinkNadirHTML.Enabled = False
                 cbxLinkNadirPano.Enabled = False
                 chkKeepOriented.Enabled = False
-                MyTour.Settings.General.TourTitle = "FPP"
                 MyTour.Settings.General.OutputFormat = "FPP"
                 btnMakeTour.Text = "create tour for FlashPanoramaPlayer"
                 TabPanoADR.Enabled = False

@@ -182,6 +182,8 @@ Partial Public Class frmJATCMain
             Me.m_bIsLoading = True
 
             Dim old_Tour As Tour_2 = Me.MyTour
+            Dim old_ProjectFile As String = m_ProjectFile
+            Dim old_SaveEnabled As Boolean = Me.saveToolStripMenuItem.Enabled
 
             MyTour = Nothing
             MyTour = New Tour_2
@@ -234,6 +236,8 @@ Partial Public Class frmJATCMain
                         End If
                     Else
                         MyTour = old_Tour
+                        m_ProjectFile = old_ProjectFile
+                        Me.saveToolStripMenuItem.Enabled = old_SaveEnabled
                     End If
                 Catch ex As Exception
                     MyTour.Settings.General.Basedir = IO.Path.GetDirectoryName(sFN)
@@ -244,6 +248,7 @@ Partial Public Class frmJATCMain
             txlTitel.Text = MyTour.Settings.General.TourTitle
             txlBaseDir.Text = MyTour.Settings.General.Basedir
             Me.ToolTip1.SetToolTip(Me.txlBaseDir, "Place all files/folder here: " & vbNewLine & txlBaseDir.Text)
+            VerifyBaseDir()
             txlStartseite.Text = MyTour.Settings.General.Startpage
             txlScreen_Width.Text = MyTour.Settings.General.OutputWidth
             txlScreen_Height.Text = MyTour.Settings.General.OutputHeight
@@ -286,6 +291,8 @@ Partial Public Class frmJATCMain
 
             cbxLinkDestPano.Items.Clear()
             cbxLinkNadirPano.Items.Clear()
+            cbxLinkDestPano.Items.Add("-----")
+            cbxLinkNadirPano.Items.Add("-----")
 
             Dim i As Integer
             Dim j As Integer
@@ -324,9 +331,6 @@ Partial Public Class frmJATCMain
 
 
                 AddPictureBox(IO.Path.Combine(MyTour.Settings.General.Basedir, MyTour.GetPanoAt(i).ImageFile), MyTour.GetPanoAt(i).ID, i)
-
-                cbxLinkDestPano.Items.Add("-----")
-                cbxLinkNadirPano.Items.Add("-----")
 
                 cbxLinkDestPano.Items.Add(MyTour.GetPanoAt(i).ID)
                 cbxLinkNadirPano.Items.Add(MyTour.GetPanoAt(i).ID)

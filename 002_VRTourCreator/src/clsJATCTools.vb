@@ -89,7 +89,7 @@ Public Class clsJATCTools
                 Dim i As Integer
 
                 For i = 0 To subDir.GetUpperBound(0)
-                    Dim n As Integer = subDir(i).LastIndexOf("\")
+                    Dim n As Integer = subDir(i).LastIndexOf(Path.DirectorySeparatorChar)
                     Dim s As String = subDir(i).Substring(n + 1, subDir(i).Length - (n + 1))
 
                     ' Skip hidden directories
@@ -112,7 +112,7 @@ Public Class clsJATCTools
         For i2 = 0 To files.GetUpperBound(0)
             ' Skip hidden files
             If (Path.GetFileName(files(i2)).StartsWith(".") = False) Then
-                Dim n As Integer = files(i2).LastIndexOf("\")
+                Dim n As Integer = files(i2).LastIndexOf(Path.DirectorySeparatorChar)
                 Dim s As String = files(i2).Substring(n + 1, files(i2).Length - (n + 1))
 
                 Try
@@ -250,7 +250,7 @@ Public Class clsJATCTools
         Try
             Dim sDestDir As String = frmJATCMain.MyTour.Settings.General.Basedir.Replace("/", "\")
             ' A named plugin takes precedence. Otherwise the resource dir is chosen from
-            ' TourTitle.
+            ' OutputFormat.
             If sPlugin <> "" Then
                 If sPlugin = "SPIV" Then
                     sResDir = frmJATCMain.MyTour.Settings.SPIV.SPIVPlugin.Replace("/", "\")
@@ -264,7 +264,7 @@ Public Class clsJATCTools
                     sResDir = frmJATCMain.MyTour.Settings.FPP.FPPPlugin.Replace("/", "\")
                 End If
             Else
-                Select Case frmJATCMain.MyTour.Settings.General.TourTitle
+                Select Case frmJATCMain.MyTour.Settings.General.OutputFormat
                     Case "SPIV"
                         sResDir = frmJATCMain.MyTour.Settings.SPIV.SPIVPlugin.Replace("/", "\")
 

@@ -235,6 +235,8 @@ Partial Public Class frmJATCMain
 				bm = Nothing
 			End If
 			PanelPanolist.Refresh()
+			cbxLinkDestPano.Items.Add("-----")
+			cbxLinkNadirPano.Items.Add("-----")
 
 			txlBaseDir.Text = MyTour.Settings.General.Basedir
 			txlTitel.Text = MyTour.Settings.General.TourTitle
