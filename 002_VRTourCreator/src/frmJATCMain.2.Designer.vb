@@ -2683,7 +2683,6 @@ Partial Class frmJATCMain
         '
         'frmJATCMain
         '
-        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(668, 560)
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.tbxMessage)
