@@ -248,6 +248,7 @@ Public Class FPP
                             If p.IsMap = False Then
                                 For k = 0 To p.NoOfHotspots - 1
                                     WriteHotspot(writer, p, k, False)
+                                    WriteSoundHotspot(writer, p, k)
                                 Next
                                 ' A flat image set on the tour takes precedence over the pano's
                                 ' own flat image.
@@ -310,6 +311,7 @@ Public Class FPP
                     Else
                         For k = 0 To p.NoOfHotspots - 1
                             WriteHotspot(writer, p, k, False)
+                            WriteSoundHotspot(writer, p, k)
                         Next
                         If Not t.FlatImage Is Nothing Then
                             WriteCap(writer, p, t.FlatImage)
@@ -417,7 +419,7 @@ Public Class FPP
                 imageFile = IO.Path.Combine(p.Parent.Settings.General.Basedir, p.ImageFile)
 
                 maskFile = IO.Path.Combine(p.Parent.Settings.General.Basedir, p.SubPath)
-                strHLImage = IO.Path.Combine(maskFile, "hs_" & p.ID & "_" & p.GetHotspot(i).LfdNr & "_mask_ol.gif")
+                maskFile = IO.Path.Combine(maskFile, "hs_" & p.ID & "_" & p.GetHotspot(i).LfdNr & "_mask_ol.gif")
                 ' The url is kept relative with forward slashes; below it is combined with Basedir
                 ' to check whether the file exists.
                 strHLImage = IO.Path.Combine(p.SubPath, "hs_" & p.ID & "_" & p.GetHotspot(i).LfdNr & "_mask_ol.gif").Replace("\", "/")
@@ -427,7 +429,7 @@ Public Class FPP
                 imgPano = Image.FromFile(IO.Path.Combine(p.Parent.Settings.General.Basedir, p.ImageFile))
                 ' For a polygon, the position comes from the mask writer rather than from the
                 ' first shape point.
-                pCenter = ip.WriteMaskImageFPP(p.GetHotspot(i).ShapeDEG, strHLImage, imgPano.Width, imgPano.Height, False)
+                pCenter = ip.WriteMaskImageFPP(p.GetHotspot(i).ShapeDEG, maskFile, imgPano.Width, imgPano.Height, False)
                 imgPano.Dispose()
 
                 bEmptyHotspot = False
@@ -612,7 +614,7 @@ Public Class FPP
 
                 If p.GetHotspot(i).SoundIsDirectional Then
                     .WriteAttributeString("enableSoundPanning", "1")
-                    .WriteAttributeString("soundRadius", p.GetHotspot(i).Radius.ToString)
+                    .WriteAttributeString("soundRadius", p.GetHotspot(i).SoundRadius.ToString)
                 Else
                     .WriteAttributeString("enableSoundPanning", "0")
                 End If

@@ -672,7 +672,7 @@ Public Class SPIV
                         ' Boolean.ToString writes "True" or "False" with a capital letter; the
                         ' same applies to loop below.
                         .WriteAttributeString("ambient", p.GetHotspot(lfdNr).SoundAmbient.ToString)
-                        .WriteAttributeString("radius", CStr(p.GetHotspot(lfdNr).Radius).Replace(",", "."))
+                        .WriteAttributeString("radius", CStr(p.GetHotspot(lfdNr).SoundRadius).Replace(",", "."))
                     End If
                     .WriteAttributeString("volume", p.GetHotspot(lfdNr).SoundVolume.ToString)
                     .WriteAttributeString("src", p.GetHotspot(lfdNr).SoundFile)
@@ -832,7 +832,7 @@ Public Class SPIV
                             .WriteStartElement("layer")
                             .WriteAttributeString("class", "hitarea")
                             .WriteAttributeString("type", "bitmap")
-                            .WriteAttributeString("src", "hs_" & p.ID & "_" & p.GetHotspot(lfdNr).LfdNr & "_mask.gif")
+                            .WriteAttributeString("src", Path.Combine(p.SubPath, "hs_" & p.ID & "_" & p.GetHotspot(lfdNr).LfdNr & "_mask.gif").Replace("\", "/"))
                             .WriteEndElement()
                             ' Write a default color-matte for hoverarea to let SpiV calculate double bitmap
                             BaseColor = p.Parent.HotspotImageDefault.HoverColorHex
@@ -841,7 +841,7 @@ Public Class SPIV
                             .WriteAttributeString("type", "matte")
                             .WriteAttributeString("color", BaseColor)
                             .WriteAttributeString("alphatype", "bitmap")
-                            .WriteAttributeString("alphasrc", "hs_" & p.ID & "_" & p.GetHotspot(lfdNr).LfdNr & "_mask_ol.gif")
+                            .WriteAttributeString("alphasrc", Path.Combine(p.SubPath, "hs_" & p.ID & "_" & p.GetHotspot(lfdNr).LfdNr & "_mask_ol.gif").Replace("\", "/"))
                             .WriteEndElement()
                             .WriteEndElement()
                         End If

@@ -161,7 +161,7 @@ Public Class clsJATCTools
                                 Dim oShape As New ArrayList
 
                                 Dim pPivot As Drawing.PointF = New Drawing.PointF
-                                Dim pHotspot As PointF = New Drawing.Point
+                                Dim pHotspot As Point = New Drawing.Point
 
                                 Dim ThetaTo As Double
                                 Dim ThetaDeg As Double = 0
