@@ -285,6 +285,28 @@ Public Class ctrlPanoDisplay
         Return ptsdevice(0)
     End Function
 
+    ' The position is recorded before the form's mouse handlers run, so they read where the mouse is.
+    Private Sub RecordMouse(ByVal e As MouseEventArgs)
+        m_MouseCoordsRaw = New Point(e.X, e.Y)
+        m_MouseCoordsPixel = BacktrackMouse(e)
+        m_MouseCoordsDEG = XY2Deg(m_MouseCoordsPixel, Me.ImageSize, Me.VFOV)
+    End Sub
+
+    Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
+        RecordMouse(e)
+        MyBase.OnMouseMove(e)
+    End Sub
+
+    Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+        RecordMouse(e)
+        MyBase.OnMouseDown(e)
+    End Sub
+
+    Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+        RecordMouse(e)
+        MyBase.OnMouseUp(e)
+    End Sub
+
     Public Shared Function XY2Deg(ByVal p As Point, ByVal s As Size, ByVal VFOV As Integer, Optional ByVal sSystem As String = "SPIV") As PointF
         Dim pD As New PointF
         If sSystem.ToUpper = "SPIV" Then

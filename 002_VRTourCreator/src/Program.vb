@@ -573,8 +573,9 @@ Partial Public Class frmJATCMain
                 CurrentPano.Projection = Pano_2.ProjectionType.panoSphere
             Else
                 CurrentPano.Projection = Pano_2.ProjectionType.panoCylinder
-                If txtVFOV.Text > 170 Then
+                If CurrentPano.VFOV > 170 Then
                     txtVFOV.Text = "170"
+                    CurrentPano.VFOV = 170
                 End If
             End If
 
@@ -584,7 +585,7 @@ Partial Public Class frmJATCMain
         End Try
     End Sub
 
-    Private Sub chkLoadFirst_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkLoadFirst.CheckedChanged
+    Private Sub chkLoadFirst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkLoadFirst.Click
         If CurrentPanoID = "" Then Exit Sub
         If chkLoadFirst.Checked Then
             MyTour.IDOfFirstPano = CurrentPano.ID
@@ -598,7 +599,7 @@ Partial Public Class frmJATCMain
 
             If Not CurrentPano Is Nothing Then
                 Dim vfov As Double
-                vfov = Math.Atan(Math.PI * bm.Height / bm.Width)
+                vfov = Math.Atan(Math.PI * CtrlPanoDisplay.ImageHeight / CtrlPanoDisplay.ImageWidth)
                 vfov = vfov * 360 / Math.PI
                 txtVFOV.Text = vfov
                 CurrentPano.VFOV = vfov

@@ -333,6 +333,7 @@ Partial Class frmJATCMain
         Me.TabControl1.Size = New System.Drawing.Size(501, 486)
         Me.TabControl1.TabIndex = 11
         AddHandler Me.TabControl1.KeyDown, AddressOf Me.TabControl1KeyDown
+        AddHandler Me.TabControl1.KeyUp, AddressOf Me.TabControl1KeyUp
         '
         'TabMain
         '

@@ -455,9 +455,9 @@ Partial Public Class frmJATCMain
                 ' unchecked, radLinkToHTML_CheckedChanged runs and sets the Action of hotspot i to
                 ' loadpano.
                 If Not CurrentPano.GetHotspot(i).HasSound Then
-                    'New SPIV as link to pano now
-                    radLinkToPano.Checked = True
-                    radLinkToHTML.Checked = False
+                    'Link radios show the hotspot's own action
+                    radLinkToPano.Checked = CurrentPano.GetHotspot(i).Action <> Hotspot_2.HotspotAction.open
+                    radLinkToHTML.Checked = CurrentPano.GetHotspot(i).Action = Hotspot_2.HotspotAction.open
 
                     chkIsSoundHotspot.Checked = False
                     chkIsDirectionalSound.Checked = False
@@ -480,6 +480,8 @@ Partial Public Class frmJATCMain
                         chkIsSoundHotspot.Checked = True 'hs has sound is enabled
                         chkIsSoundHotspot.Enabled = True
                         chkIsDirectionalSound.Checked = CurrentPano.GetHotspot(i).SoundIsDirectional
+                        chkIsDirectionalSound.Enabled = True
+                        btnSelectSoundFile.Enabled = True
 
                         txtSoundAmbient.Enabled = True
                         txtSoundAmbient.Text = CurrentPano.GetHotspot(i).SoundAmbient.ToString
@@ -492,6 +494,7 @@ Partial Public Class frmJATCMain
                     Else 'Remove sound HS. Not supported in PTB
                         chkIsSoundHotspot.Enabled = False
                         chkIsDirectionalSound.Enabled = False
+                        btnSelectSoundFile.Enabled = False
 
                         txtSoundAmbient.Enabled = False
 

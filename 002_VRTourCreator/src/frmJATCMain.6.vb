@@ -228,8 +228,7 @@ Partial Public Class frmJATCMain
 			PanelPanolist.Controls.Clear()
 			cbxLinkDestPano.Items.Clear()
 			cbxLinkNadirPano.Items.Clear()
-			If Not bm Is Nothing Then
-				bm.Dispose()
+			If CtrlPanoDisplay.Image Is Nothing Then
 				TabPanoPano.Enabled = False
 				SetActiveHotspot(-1)
 				bm = Nothing

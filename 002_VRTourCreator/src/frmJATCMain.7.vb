@@ -8,7 +8,6 @@ Partial Public Class frmJATCMain
 
 	Private Sub PanelColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 		Try
-			Dim hs As Hotspot_2
 			If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
 				' Late-bound, so the sender must expose BackColor and Tag.
 				sender.BackColor = ColorDialog1.Color
@@ -16,9 +15,6 @@ Partial Public Class frmJATCMain
 				' only the panel colour. A missing tag throws, and the error is reported below.
 				Select Case sender.tag.tolower
 					Case "base"
-						hs = New Hotspot_2(2)
-						hs = CurrentPano.GetHotspot(CurrentHSID)
-						hs.OpenView = 1
 						CurrentPano.GetHotspot(CurrentHSID).HSImage.BaseColor = Nothing
 						CurrentPano.GetHotspot(CurrentHSID).HSImage.BaseColor = ColorDialog1.Color
 					Case "pressed"
