@@ -16,7 +16,11 @@ Partial Public Class frmJATCMain
                     MyTour.FlatImage.LinkedPano = cbxLinkNadirPano.SelectedItem
                     If MyTour.GetPano(cbxLinkNadirPano.SelectedItem).IsMap Then
                         MyTour.FlatImage.Action = FlatImage.LinkAction.showmap
+                    Else
+                        MyTour.FlatImage.Action = FlatImage.LinkAction.loadpano
                     End If
+                Else
+                    MyTour.FlatImage.LinkedPano = ""
                 End If
             Else
                 If Not CurrentPano.FlatImage Is Nothing Then
@@ -25,6 +29,8 @@ Partial Public Class frmJATCMain
                         If Not MyTour.GetPano(cbxLinkNadirPano.SelectedItem) Is Nothing Then
                             If MyTour.GetPano(cbxLinkNadirPano.SelectedItem).IsMap Then
                                 CurrentPano.FlatImage.Action = FlatImage.LinkAction.showmap
+                            Else
+                                CurrentPano.FlatImage.Action = FlatImage.LinkAction.loadpano
                             End If
                         End If
                     Else
@@ -126,7 +132,7 @@ Partial Public Class frmJATCMain
             Me.cbxLinkNadirPano.Enabled = radNadirLinkToPano.Checked
             Me.txtLinkNadirHTML.Enabled = radNadirLinkToHTML.Checked
 
-            If CurrentHSID <= -1 Then
+            If CurrentPanoID = "" Then
                 Exit Sub
             End If
 
