@@ -377,7 +377,8 @@ Partial Public Class frmJATCMain
         If m_bIsLoading Then Exit Sub
 
         If IsNumeric(txtCompassDeclination.Text) Then
-            CurrentPano.CompassDeclination = txtCompassDeclination.Text
+            ' The box shows the value converted as in SetActivePano; convert it back to 0..360.
+            CurrentPano.CompassDeclination = (360 + If(MyTour.Settings.General.OutputFormat = "SPIV", -1, 1) * CSng(txtCompassDeclination.Text)) Mod 360
         Else
             txtCompassDeclination.Text = "0"
         End If

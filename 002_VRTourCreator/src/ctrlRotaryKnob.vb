@@ -16,7 +16,7 @@ Public Class ctrlRotaryKnob
     Private m_Foreground As String = ""
     Private m_isLimited As Boolean = True
     Private m_isLocked As Boolean = False
-    Private m_scaleSize As Double = 1.0
+    Private m_scaleSize As Double = 0.6
 
     Public Sub New()
         ' Transparent BackColor needs this style, or setting it throws.

@@ -33,8 +33,8 @@ Partial Public Class frmJATCMain
 				txtDeclination.Text = CStr(CtrlBearing.angleValue)
 				MyTour.GetPano(CurrentHSLinkDestID).CompassDeclination = CSng(txtDeclination.Text)
 				Dim fDecl As Single
-				fDecl = CurrentPano.CompassDeclination
-				If MyTour.Settings.General.TourTitle = "SPIV" Then
+				fDecl = MyTour.GetPano(CurrentHSLinkDestID).CompassDeclination
+				If MyTour.Settings.General.OutputFormat = "SPIV" Then
 					If fDecl > 180 Then
 						fDecl = 360 - fDecl
 					Else
@@ -54,14 +54,14 @@ Partial Public Class frmJATCMain
 	Private Sub txtDeclination_Leave(ByVal sender As Object, ByVal e As System.EventArgs) _
  Handles txtDeclination.Leave
 		Try
-			If m_bIsLoading Then Return
+			If m_bIsLoading Or CurrentHSLinkDestID = "" Then Return
 			If IsNumeric(txtDeclination.Text) Then
-				CurrentPano.CompassDeclination = CSng(txtDeclination.Text)
+				MyTour.GetPano(CurrentHSLinkDestID).CompassDeclination = CSng(txtDeclination.Text)
 				Dim fDecl As Single
-				fDecl = CurrentPano.CompassDeclination
+				fDecl = MyTour.GetPano(CurrentHSLinkDestID).CompassDeclination
 
 				CtrlBearing.angleValue = CInt(fDecl)
-				If MyTour.Settings.General.TourTitle = "SPIV" Then
+				If MyTour.Settings.General.OutputFormat = "SPIV" Then
 					If fDecl > 180 Then
 						fDecl = 360 - fDecl
 					Else
