@@ -114,7 +114,7 @@ Public Class HotspotTests
 
     <Fact>
     Public Sub PanoSettingsAreStoredAndSurviveSelection()
-        Using f As frmJATCMain = OnPanoTab()
+        Using f As frmJATCMain = OnPanoTab(), errorBoxes As New ModalCloser()
             Dim a As Pano_2 = AddPano(f, "a.jpg", 400, 200)
             Dim b As Pano_2 = AddPano(f, "b.jpg", 400, 200)
             Dim c As Pano_2 = AddPano(f, "c.jpg", 900, 200)

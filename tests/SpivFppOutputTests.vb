@@ -78,7 +78,7 @@ Public Class SpivFppOutputTests
 
     <Fact>
     Public Sub FppWritesSoundHotspotPolygonOutlineAndAutoHotspots()
-        Using f As frmJATCMain = StartForm(NewBasedir())
+        Using f As frmJATCMain = StartForm(NewBasedir()), errorBoxes As New ModalCloser()
             Dim t As Tour_2 = BuildTour(f)
             FPP.WriteMainXML(t, "")
             Dim doc As New XmlDocument()
