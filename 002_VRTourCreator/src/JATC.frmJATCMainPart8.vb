@@ -524,7 +524,7 @@ Partial Public Class frmJATCMain
         Try
             OpenFileDialog1.Title = "Select image for nadir/flat image"
             OpenFileDialog1.Filter = "Image|*.jpeg;*.jpg;*.tif;*.gif;*.png"
-            OpenFileDialog1.InitialDirectory = MyTour.Settings.General.Basedir.Replace("/", "\")
+            OpenFileDialog1.InitialDirectory = MyTour.Settings.General.Basedir.Replace("/"c, IO.Path.DirectorySeparatorChar)
             OpenFileDialog1.CheckFileExists = True
             OpenFileDialog1.FileName = ""
             If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then

@@ -38,8 +38,9 @@ Partial Public Class frmJATCMain
             With Me.OpenFileDialog1
                 .Title = "Select image"
                 .Filter = "Image|*.jpeg;*.jpg;*.tif;*.gif"
-                ' Basedir may hold forward slashes; the dialog is given backslashes.
-                .InitialDirectory = MyTour.Settings.General.Basedir.Replace("/", "\")
+                ' Basedir may hold forward slashes; the dialog is given the system's separators, so the
+                ' chosen file names can be opened as images.
+                .InitialDirectory = MyTour.Settings.General.Basedir.Replace("/"c, IO.Path.DirectorySeparatorChar)
                 .CheckFileExists = True
                 .FileName = ""
                 .Multiselect = True

@@ -384,7 +384,7 @@ Partial Public Class frmJATCMain
 			Dim imgFilePath As String
 			OpenFileDialog1.Title = "Image used for hotspot (" + sender.tag + ")"
 			OpenFileDialog1.Filter = "Image|*.gif;*.png"
-			OpenFileDialog1.InitialDirectory = MyTour.Settings.General.Basedir.Replace("/", "\")
+			OpenFileDialog1.InitialDirectory = MyTour.Settings.General.Basedir.Replace("/"c, IO.Path.DirectorySeparatorChar)
 			OpenFileDialog1.CheckFileExists = True
 			OpenFileDialog1.FileName = ""
 			If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
