@@ -84,12 +84,10 @@ Public Class PlayerOutputTests
     End Function
 
     ''' <summary>
-    ''' A stand-in plugin folder holding one file, set for the current format, then "create tour".
+    ''' The stand-in plugin folder set for the current format, then "create tour".
     ''' </summary>
     Private Sub MakeTour()
-        Dim plugin As String = basedir & "_plugin"
-        Directory.CreateDirectory(plugin)
-        File.WriteAllText(Path.Combine(plugin, "viewer.txt"), "stand-in")
+        Dim plugin As String = PreviewTests.PluginFolder
         With frmJATCMain.MyTour.Settings
             .IVP.IVPPlugin = plugin
             .IVP.IVPProPlugin = plugin

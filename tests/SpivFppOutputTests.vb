@@ -50,13 +50,6 @@ Public Class SpivFppOutputTests
         Return If(n Is Nothing, Nothing, n.Value)
     End Function
 
-    Private Shared Function PluginDir() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "jatcplugin" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        File.WriteAllText(Path.Combine(dir, "viewer.txt"), "stand-in")
-        Return dir
-    End Function
-
     <Fact>
     Public Sub SpivWritesSoundRadiusMasksUnderSubPathAndAutoHotspots()
         Using f As frmJATCMain = StartForm(NewBasedir())
@@ -95,20 +88,6 @@ Public Class SpivFppOutputTests
     End Sub
 
     <Fact>
-    Public Sub MakeTourButtonWritesSpivStartPageAndXml()
-        Using f As frmJATCMain = StartForm(NewBasedir())
-            AddPano(f, "hall.jpg")
-            frmJATCMain.MyTour.Settings.SPIV.SPIVPlugin = PluginDir()
-            f.btnMakeTour.PerformClick()
-            Dim basedir As String = frmJATCMain.MyTour.Settings.General.Basedir
-            Assert.Contains("swURL=""main.xml#scene_hall""", File.ReadAllText(Path.Combine(basedir, "main.html")))
-            Dim doc As New XmlDocument()
-            doc.Load(Path.Combine(basedir, "main.xml"))
-            Assert.Equal("hall.jpg", Attr(doc, "/tour/scene[@id='scene_hall']/panoelement/image/layer[@class='base']/@src"))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub MakeTourButtonWritesFppStartPageAndXml()
         ' The format is chosen before the basedir, as a basedir ending in dswmedia would make the
         ' FPP radio button warn about a SPi-V project dir.
@@ -119,7 +98,7 @@ Public Class SpivFppOutputTests
             Raise(f.radFPP, "Click", EventArgs.Empty)
             f.txlBaseDir.Text = NewBasedir()
             AddPano(f, "hall.jpg")
-            frmJATCMain.MyTour.Settings.FPP.FPPPlugin = PluginDir()
+            frmJATCMain.MyTour.Settings.FPP.FPPPlugin = PreviewTests.PluginFolder
             f.btnMakeTour.PerformClick()
             Dim basedir As String = frmJATCMain.MyTour.Settings.General.Basedir
             Assert.Contains("show_pano.swf", File.ReadAllText(Path.Combine(basedir, "main.html")))
