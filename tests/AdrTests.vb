@@ -74,13 +74,18 @@ Public Class AdrTests
     <Fact>
     Public Sub LoadMaskButtonIsOnWhileAutoMaskIsOff()
         Using f As frmJATCMain = StartOnPanoTab()
-            AddPano(f, "hall.jpg")
+            Dim p As Pano_2 = AddPano(f, "hall.jpg")
             Dim loadMask As Button = Ctl(Of Button)(f, "btnADRLoadMaskImage")
+            Dim auto As CheckBox = Ctl(Of CheckBox)(f, "chkAutoBlendMask")
             Dim tabs As TabControl = f.TabControlPano
             Raise(Box(f), "Click", EventArgs.Empty)
             Assert.False(loadMask.Enabled)
-            Raise(Ctl(Of CheckBox)(f, "chkAutoBlendMask"), "Click", EventArgs.Empty)
+            Raise(auto, "Click", EventArgs.Empty)
             Assert.True(loadMask.Enabled)
+            ' the unticked box is the pano's: selecting the pano again keeps it unticked
+            Assert.False(p.ADRAutoMask)
+            CallPrivate(f, "SetActivePano", p.ID, 0)
+            Assert.False(auto.Checked)
             ' Selecting the ADR tab sets the buttons again (Program.vb), and so does ticking the box.
             tabs.SelectedTab = Ctl(Of TabPage)(f, "TabPanoADR")
             Raise(tabs, "Click", EventArgs.Empty)

@@ -23,4 +23,16 @@ Public Class GalleryTests
             Assert.Equal(New Size(80, 40), Image.FromFile(Path.Combine(basedir, "thumb_hall.jpg")).Size)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub NavigationImageFromOutsideTheBasedirIsCopiedToCommon()
+        Using f As frmJATCMain = StartForm(NewBasedir()), dialogs As New ModalCloser()
+            Dim basedir As String = frmJATCMain.MyTour.Settings.General.Basedir
+            dialogs.Pick = MakeImage(Path.GetDirectoryName(basedir), "left.png", 20, 10)
+            dialogs.Answers = {"Open", "OK"}
+            Raise(Ctl(Of Button)(f, "btnNavLeftImage"), "Click", EventArgs.Empty)
+            Assert.True(File.Exists(Path.Combine(basedir, "common", "left.png")))
+            Assert.Equal("common/left.png", frmJATCMain.MyTour.Settings.Gallery.NavImageLeft)
+        End Using
+    End Sub
 End Class

@@ -58,17 +58,23 @@ Public Class HotspotTests
             Assert.Equal("100,80", Pts(hs.Shape))
             Assert.Equal(New PointF(-90, 18), hs.ShapeDEG(0))
             Assert.Equal(18, hs.Radius)
+            ' each shape ends the drawing: the pan tool is back and a further click draws nothing
+            Assert.True(f.tolPan.Checked)
+            ClickAt(d, 5, 5)
+            Assert.Equal("100,80", Pts(hs.Shape))
 
             Raise(f.tolDrawRect, "Click", EventArgs.Empty)
             ClickAt(d, 60, 30)
             ClickAt(d, 20, 70)
             Assert.Equal("40,60 40,140 120,140 120,60", Pts(hs.Shape))
+            Assert.True(f.tolPan.Checked)
 
             Raise(f.tolDrawPoly, "Click", EventArgs.Empty)
             ClickAt(d, 10, 10)
             ClickAt(d, 90, 10)
             ClickAt(d, 50, 60)
             Raise(d, "DoubleClick", EventArgs.Empty)
+            Raise(d, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 50, 60, 0))
             Assert.Equal("20,20 180,20 100,120 20,20", Pts(hs.Shape))
         End Using
     End Sub
@@ -103,12 +109,88 @@ Public Class HotspotTests
     End Sub
 
     <Fact>
+    Public Sub HotspotTakesItsLinkTitleAndANumberOfItsOwn()
+        Using f As frmJATCMain = OnPanoTab()
+            AddPano(f, "room.jpg").Titel = "Living room"
+            Dim hall As Pano_2 = AddPano(f, "hall.jpg")
+            NewHotspot(f)
+            NewHotspot(f)
+            Dim second As Hotspot_2 = hall.GetHotspot(1)
+            f.cbxLinkDestPano.SelectedItem = "room"
+            Assert.Equal("Living room", second.Titel)
+            ' a title typed afterwards stays when the hotspot is selected again
+            f.txlHSTitel.Text = "To the room"
+            Raise(f.txlHSTitel, "Leave", EventArgs.Empty)
+            f.cbxCurrentHotspot.SelectedIndex = 0
+            f.cbxCurrentHotspot.SelectedIndex = 1
+            Assert.Equal("To the room", second.Titel)
+            Assert.Equal("To the room", f.txlHSTitel.Text)
+
+            ' the first deleted, one added: no number is held twice
+            f.cbxCurrentHotspot.SelectedIndex = 0
+            Raise(f.btnDel, "Click", EventArgs.Empty)
+            NewHotspot(f)
+            Assert.Equal(2, hall.NoOfHotspots)
+            Assert.NotEqual(hall.GetHotspot(0).LfdNr, hall.GetHotspot(1).LfdNr)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OwnHotspotImageFromOutsideTheBasedirIsCopiedToCommon()
+        Using f As frmJATCMain = OnPanoTab(), dialogs As New ModalCloser()
+            Dim basedir As String = frmJATCMain.MyTour.Settings.General.Basedir
+            AddPano(f, "hall.jpg")
+            NewHotspot(f)
+            Raise(Ctl(Of CheckBox)(f, "chkHSImageDefaults"), "Click", EventArgs.Empty)
+            dialogs.Pick = MakeImage(Path.GetDirectoryName(basedir), "own.png", 16, 16)
+            dialogs.Answers = {"Open", "OK"}
+            Raise(Ctl(Of PictureBox)(f, "PicBoxHSImageBase"), "Click", EventArgs.Empty)
+            Assert.True(File.Exists(Path.Combine(basedir, "common", "own.png")))
+            Assert.Equal("common/own.png", frmJATCMain.CurrentPano.GetHotspot(0).HSImage.BaseImg)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CtrlKeyReleaseEndsOverwrite()
         Using f As frmJATCMain = OnPanoTab()
             Raise(f.TabControl1, "KeyDown", New KeyEventArgs(Keys.ControlKey Or Keys.Control))
             Assert.True(Ctl(Of Boolean)(f, "m_CtrlKeyIsPressed"))
             Raise(f.TabControl1, "KeyUp", New KeyEventArgs(Keys.ControlKey))
             Assert.False(Ctl(Of Boolean)(f, "m_CtrlKeyIsPressed"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Text typed into a box, then the box left: WinForms raises Leave, Validating, Validated.
+    ''' </summary>
+    Private Shared Sub TypeAndLeave(ByVal box As TextBox, ByVal text As String)
+        box.Text = text
+        Raise(box, "Leave", EventArgs.Empty)
+        Raise(box, "Validating", New ComponentModel.CancelEventArgs())
+        Raise(box, "Validated", EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub CameraAndDescriptionBoxesStoreWhatTheyShow()
+        Using f As frmJATCMain = OnPanoTab()
+            Dim a As Pano_2 = AddPano(f, "a.jpg")
+            Dim b As Pano_2 = AddPano(f, "b.jpg")
+            ClickThumb(f, a)
+            TypeAndLeave(f.txlCameraTilt, "120")
+            Assert.Equal("90", f.txlCameraTilt.Text)
+            Assert.Equal(90.0F, a.CameraTilt)
+            TypeAndLeave(f.txlFOV, "abc")
+            Assert.Equal("100", f.txlFOV.Text)
+            Assert.Equal(100.0F, a.FOV)
+
+            f.txtDescription.Text = "Entrance hall"
+            Raise(f.txtDescription, "Leave", EventArgs.Empty)
+            ClickThumb(f, b)
+            Assert.Equal("", f.txtDescription.Text)
+            Raise(f.txtDescription, "Leave", EventArgs.Empty)
+            ClickThumb(f, a)
+            Assert.Equal("Entrance hall", f.txtDescription.Text)
+            Assert.Equal("", b.Description)
         End Using
     End Sub
 

@@ -41,6 +41,34 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub MapBoxesShowTheMapsOwnValues()
+        Using f As frmJATCMain = StartForm(NewBasedir()), dialogs As New ModalCloser()
+            dialogs.Pick = MakeImage(frmJATCMain.MyTour.Settings.General.Basedir, "plan.jpg", 300, 200)
+            dialogs.Answers = {"Open", "OK"}
+            f.TabControl1.SelectedTab = f.TabPano
+            f.TabControlPano.SelectedTab = f.TabPanoMap
+            Raise(f.TabControlPano, "Click", EventArgs.Empty)
+            ' a map added, its transparency set, deleted, and a map added again
+            Raise(f.btnNew, "Click", EventArgs.Empty)
+            Ctl(Of TextBox)(f, "txtMapAlphaValue").Text = "70"
+            Raise(Ctl(Of TextBox)(f, "txtMapAlphaValue"), "Leave", EventArgs.Empty)
+            Raise(f.btnDel, "Click", EventArgs.Empty)
+            Raise(f.btnNew, "Click", EventArgs.Empty)
+            Dim map As Pano_2 = frmJATCMain.MyTour.GetMap()
+            Assert.True(map.IsMap)
+            Assert.Equal("50", Ctl(Of TextBox)(f, "txtMapAlphaValue").Text)
+            Assert.Equal(CStr(frmJATCMain.MyTour.Settings.General.ViewerHeight), f.txtPTVViewer_Height.Text)
+            Assert.Equal(CStr(frmJATCMain.MyTour.Settings.General.ViewerWidth), f.txtPTVViewer_Width.Text)
+
+            ' PurePlayerPro's map position is shown in the x/y boxes
+            frmJATCMain.MyTour.Settings.General.OutputFormat = "IVPPRO"
+            map.MapPositionIVP = New Point(20, 30)
+            CallPrivate(f, "SetActivePano", map.ID, 0)
+            Assert.Equal("20 30", f.txtMapPosIVP_X.Text & " " & f.txtMapPosIVP_Y.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DeclinationBoxesKeepLinkedPanoValuePerFormat()
         Using f As frmJATCMain = StartForm(NewBasedir())
             Dim room As Pano_2 = MapLinkedToRoom(f)

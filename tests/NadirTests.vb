@@ -53,6 +53,37 @@ Public Class NadirTests
     End Sub
 
     <Fact>
+    Public Sub NadirTabShowsTheLoadedImageAndStaysEditableAfterARemove()
+        Using f As frmJATCMain = StartForm(NewBasedir()), dialogs As New ModalCloser()
+            f.TabControl1.SelectedTab = f.TabPano
+            Dim hall As Pano_2 = AddPano(f, "hall.jpg")
+            Dim room As Pano_2 = AddPano(f, "room.jpg")
+            f.TabControl1.SelectedTab = f.TabNadirLayer
+            Raise(f.TabControl1, "Click", EventArgs.Empty)
+            hall.FlatImage = LoadCap("cap.jpg")
+            CallPrivate(f, "SetActivePano", hall.ID, 0)
+            Enter(f.txtNadirRoll, "5")
+
+            ' room's own image, loaded through the button: its values are shown, remove is on
+            CallPrivate(f, "SetActivePano", room.ID, 0)
+            dialogs.Pick = Path.Combine(frmJATCMain.MyTour.Settings.General.Basedir, "cap.jpg")
+            dialogs.Answers = {"Open"}
+            Raise(f.btnLoadCapImage, "Click", EventArgs.Empty)
+            Assert.Equal("cap.jpg", room.FlatImage.NadirFile)
+            Assert.Equal(room.FlatImage.Roll.ToString(), f.txtNadirRoll.Text)
+            Assert.True(f.btnRemoveCapImage.Enabled)
+
+            ' removed from room: hall's image stays editable
+            Raise(f.btnRemoveCapImage, "Click", EventArgs.Empty)
+            Assert.Null(room.FlatImage)
+            CallPrivate(f, "SetActivePano", hall.ID, 0)
+            Assert.Equal("5", f.txtNadirRoll.Text)
+            Assert.True(f.radNadirLinkToPano.Enabled)
+            Assert.True(f.chkKeepOriented.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NadirLinkActionFollowsChosenTarget()
         Using f As frmJATCMain = StartForm(NewBasedir())
             AddPano(f, "room.jpg")

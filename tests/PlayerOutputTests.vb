@@ -120,7 +120,7 @@ Public Class PlayerOutputTests
     <Fact>
     Public Sub PurePlayerProMapButtonsPanoramaFilesAndFlatImage()
         Build(Function(x) x.radPurePlayerPro)
-        File.WriteAllText(Path.Combine(basedir, "gui.xml"), "<gui xmlns=""http://www.immervision.com/gui""><viewer id=""v"" /></gui>")
+        File.Copy(Path.Combine(PreviewTests.PluginFolder, "gui.xml"), Path.Combine(basedir, "gui.xml"))
         IVPPro.WriteMap(map)
         InGerman(Sub()
                      Assert.True(IVPPro.WritePanorama(hall))
@@ -160,9 +160,13 @@ Public Class PlayerOutputTests
 
     <Fact>
     Public Sub J14MakeTourForPurePlayerPro()
-        Build(Function(x) x.radPurePlayerPro, False)
-        MakeTour()
+        Build(Function(x) x.radPurePlayerPro)
+        Using errorBoxes As New ModalCloser()
+            MakeTour()
+        End Using
         Assert.Contains("<param name=""panorama"" value=""hall.xml"">", Written("main.html"))
+        ' the GUI template comes from the plugin folder and takes the map and its button
+        Assert.Contains("id=""button_0""", Written("gui.xml"))
         Assert.Contains("file=""hall.jpg""", Written("hall.xml"))
         Assert.Contains("file=""sub/room.jpg""", Written("room.xml"))
     End Sub

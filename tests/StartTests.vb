@@ -33,11 +33,14 @@ Public Class SessionTests
                 f.Show()
                 f.txlStartseite.Text = "tour.html"
                 Raise(f.txlStartseite, "Leave", EventArgs.Empty)
+                ' as Settings > PTViewer's OK stores it
+                frmJATCMain.MyTour.Settings.PTV.HSMap.ApplyCompass = True
                 f.Close()
             End Using
             Using f As New frmJATCMain()
                 f.Show()
                 Assert.Equal("tour.html", f.txlStartseite.Text)
+                Assert.True(frmJATCMain.MyTour.Settings.PTV.HSMap.ApplyCompass)
             End Using
         Finally
             File.WriteAllText(settingsFile, shipped)

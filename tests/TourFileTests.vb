@@ -68,6 +68,20 @@ Public Class TourFileTests
     End Sub
 
     <Fact>
+    Public Sub NewTourWithSpivAsksOnceAndShowsTheMissingBasedir()
+        Using f As frmJATCMain = StartForm(NewBasedir()), boxes As New ModalCloser()
+            boxes.Answers = {"Yes"}
+            f.ToolStripMenuItem_NewTour_Click(Nothing, EventArgs.Empty)
+            Assert.Equal(1, boxes.Seen.Count)
+            Assert.True(f.radSPIV.Checked)
+            Assert.Equal("Not set", f.txlBaseDir.Text)
+            Assert.Equal(Color.Red, f.txlBaseDir.BackColor)
+            Assert.False(f.TabPano.Enabled)
+            Assert.False(Ctl(Of ToolStripMenuItem)(f, "settingsToolStripMenuItem").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SavedTourOpensInAProgramStartedWithoutBasedir()
         Dim basedir As String = Path.Combine(Path.GetTempPath(), "jatc" & Guid.NewGuid().ToString("N"), "tour")
         Dim jt2 As String = Path.Combine(basedir, "My_Tour.jt2")
@@ -87,6 +101,7 @@ Public Class TourFileTests
             ' What the nadir button does once its file dialog has answered.
             MakeImage(basedir, "nadir.jpg", 100, 100)
             a.FlatImage = New FlatImage("nadir.jpg")
+            Ctl(Of ComboBox)(f, "cbxGalleryPosition").SelectedItem = "R"
             ' File > Save on a tour that has a project file.
             f.GetType().GetField("m_ProjectFile", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, jt2)
             f.ToolStripMenuItem_SaveTour_Click(Ctl(Of ToolStripMenuItem)(f, "saveToolStripMenuItem"), EventArgs.Empty)
@@ -108,6 +123,7 @@ Public Class TourFileTests
             Assert.Equal("My Tour", g.txlTitel.Text)
             Assert.Equal("IVPPRO", t.OutputFormat)
             Assert.True(g.radPurePlayerPro.Checked)
+            Assert.Equal("R", Ctl(Of ComboBox)(g, "cbxGalleryPosition").SelectedItem)
             Assert.Equal(basedir, g.txlBaseDir.Text)
             Assert.True(g.TabPano.Enabled)
             Assert.True(g.TabNadirLayer.Enabled)

@@ -550,7 +550,7 @@ End Class
             m_ApplyPressed = value
         End Set
     End Property
-    Friend Property ApplyCompass() As Boolean
+    Public Property ApplyCompass() As Boolean
         Get
             Return m_ApplyCompass
         End Get

@@ -24,8 +24,12 @@ Partial Public Class frmJATCMain
         If (CurrentHSID > -1) Then
             ' The "-----" entry means "no destination" and clears the link.
             If (cbxLinkDestPano.SelectedItem <> "-----") Then
+                ' The hotspot title defaults to the destination pano's title, stored when the
+                ' destination changes.
+                If CurrentPano.GetHotspot(CurrentHSID).LinkedPano <> CStr(cbxLinkDestPano.SelectedItem) Then
+                    CurrentPano.GetHotspot(CurrentHSID).Titel = MyTour.GetPano(CStr(cbxLinkDestPano.SelectedItem)).Titel
+                End If
                 CurrentPano.GetHotspot(CurrentHSID).LinkedPano = CStr(cbxLinkDestPano.SelectedItem)
-                ' The hotspot title defaults to the destination pano's title.
                 txlHSTitel.Text = MyTour.GetPano(CStr(cbxLinkDestPano.SelectedItem)).Titel
                 If (CurrentPano.GetHotspot(CurrentHSID).HasSound) Then
                     ' Only a warning; the link is still stored.
@@ -558,6 +562,8 @@ Partial Public Class frmJATCMain
                 radNadirLinkToPano.Enabled = True
                 radNadirLinkToHTML.Enabled = True
                 txtLinkNadirHTML.Enabled = True
+                ' Shows the new image's link and position and enables remove, as reselecting does.
+                SetActivePano(CurrentPanoID)
                 PicBoxCap.Refresh()
             End If
         Catch ex As Exception

@@ -261,6 +261,7 @@ Partial Public Class frmJATCMain
 
             txtGalleryHeight.Text = MyTour.Settings.Gallery.GalleryHeight.ToString
             txtAlpha.Text = MyTour.Settings.Gallery.Alpha.ToString
+            cbxGalleryPosition.SelectedItem = MyTour.Settings.Gallery.Position
             txtFontName.Text = MyTour.Settings.Gallery.Font
             PanelTextColor.BackColor = MyTour.Settings.Gallery.TextColor
             PanelColor.BackColor = MyTour.Settings.Gallery.BackColor
@@ -403,12 +404,8 @@ Partial Public Class frmJATCMain
                 End If
 
                 btnRemoveCapImage.Enabled = False
+                ' The group box disables its children; their own Enabled follows the output format.
                 gBoxNadirCap.Enabled = False
-                cbxLinkNadirPano.Enabled = False
-                chkKeepOriented.Enabled = False
-                radNadirLinkToPano.Enabled = False
-                radNadirLinkToHTML.Enabled = False
-                txtLinkNadirHTML.Enabled = False
                 txtLinkNadirHTML.Text = ""
 
                 cbxLinkNadirPano.SelectedItem = "-----"

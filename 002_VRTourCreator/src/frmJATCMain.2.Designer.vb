@@ -849,7 +849,7 @@ Partial Class frmJATCMain
         Me.txlmaxFOV.Name = "txlmaxFOV"
         Me.txlmaxFOV.Size = New System.Drawing.Size(32, 20)
         Me.txlmaxFOV.TabIndex = 51
-        AddHandler Me.txlmaxFOV.Leave, AddressOf Me.txlmaxFOV_Leave
+        AddHandler Me.txlmaxFOV.Validated, AddressOf Me.txlmaxFOV_Leave
         AddHandler Me.txlmaxFOV.Validating, AddressOf Me.txlmaxFOV_Validating
         '
         'txlminFOV
@@ -859,7 +859,7 @@ Partial Class frmJATCMain
         Me.txlminFOV.Name = "txlminFOV"
         Me.txlminFOV.Size = New System.Drawing.Size(32, 20)
         Me.txlminFOV.TabIndex = 49
-        AddHandler Me.txlminFOV.Leave, AddressOf Me.txlminFOV_Leave
+        AddHandler Me.txlminFOV.Validated, AddressOf Me.txlminFOV_Leave
         AddHandler Me.txlminFOV.Validating, AddressOf Me.txlminFOV_Validating
         '
         'Label11
@@ -879,7 +879,7 @@ Partial Class frmJATCMain
         Me.txlFOV.Size = New System.Drawing.Size(32, 20)
         Me.txlFOV.TabIndex = 48
         Me.txlFOV.Text = "110"
-        AddHandler Me.txlFOV.Leave, AddressOf Me.txlFOV_Leave
+        AddHandler Me.txlFOV.Validated, AddressOf Me.txlFOV_Leave
         AddHandler Me.txlFOV.Validating, AddressOf Me.txlFOV_Validating
         '
         'txlCameraTilt
@@ -889,7 +889,7 @@ Partial Class frmJATCMain
         Me.txlCameraTilt.Name = "txlCameraTilt"
         Me.txlCameraTilt.Size = New System.Drawing.Size(32, 20)
         Me.txlCameraTilt.TabIndex = 47
-        AddHandler Me.txlCameraTilt.Leave, AddressOf Me.txlCameraTilt_Leave
+        AddHandler Me.txlCameraTilt.Validated, AddressOf Me.txlCameraTilt_Leave
         AddHandler Me.txlCameraTilt.Validating, AddressOf Me.txlCameraTilt_Validating
         '
         'txlCameraPan
@@ -899,7 +899,7 @@ Partial Class frmJATCMain
         Me.txlCameraPan.Name = "txlCameraPan"
         Me.txlCameraPan.Size = New System.Drawing.Size(32, 20)
         Me.txlCameraPan.TabIndex = 45
-        AddHandler Me.txlCameraPan.Leave, AddressOf Me.txlCameraPan_Leave
+        AddHandler Me.txlCameraPan.Validated, AddressOf Me.txlCameraPan_Leave
         AddHandler Me.txlCameraPan.Validating, AddressOf Me.txlCameraPan_Validating
         '
         'Label4

@@ -388,7 +388,8 @@ Partial Public Class frmJATCMain
                 '/* reset drawing stage (mouse down and up) variables */
                 ptlistDEG.Clear()
                 ptlist.Clear()
-                tolPan.Select()
+                tolPan.Checked = True
+                tolPan_Click(tolPan, EventArgs.Empty)
                 SetActiveHotspot(CurrentHSID)
 
             ElseIf tolDrawRect.Checked Then
@@ -445,7 +446,8 @@ Partial Public Class frmJATCMain
 
                     ptlist.Clear()
                     ptlistDEG.Clear()
-                    tolPan.Select()
+                    tolPan.Checked = True
+                    tolPan_Click(tolPan, EventArgs.Empty)
                     SetActiveHotspot(CurrentHSID)
                 End If
             End If
@@ -484,7 +486,8 @@ Partial Public Class frmJATCMain
                 ptlistDEG.Clear()
 
                 '/* reset drawing stage (last and double click) variables */
-                tolPan.Select()
+                tolPan.Checked = True
+                tolPan_Click(tolPan, EventArgs.Empty)
 
                 SetActiveHotspot(CurrentHSID)
             End If

@@ -105,6 +105,8 @@ Partial Public Class frmJATCMain
                         Me.TabPanoMap.Enabled = True
                         CurrentPano.IsMap = True
                         MyTour.HasMap = True
+                        ' Shown again now that it is the map, so the map block shows its own values.
+                        SetActivePano(newID, 0)
                     ElseIf Me.TabControlPano.SelectedTab.Name.ToLower = "tabpanohs" Then
                         ' Adding from the hotspot tab switches back to the first tab.
                         Me.TabControlPano.SelectedIndex = 0
@@ -119,9 +121,13 @@ Partial Public Class frmJATCMain
 
     Private Sub NewHotspot()
         Try
-            ' The new hotspot gets the current count as its index, which equals NoOfHotspots - 1
-            ' once it is added.
-            Dim tmpHS As New Hotspot_2(CurrentPano.NoOfHotspots)
+            ' The new hotspot gets the highest number of the pano plus one, so numbers stay
+            ' unique after a delete.
+            Dim iLfdNr As Integer = 0
+            For j As Integer = 0 To CurrentPano.NoOfHotspots - 1
+                iLfdNr = Math.Max(iLfdNr, CurrentPano.GetHotspot(j).LfdNr + 1)
+            Next
+            Dim tmpHS As New Hotspot_2(iLfdNr)
             tmpHS.Titel = ""
             tmpHS.HSImage = Nothing
             CurrentPano.AddHotspot(tmpHS)

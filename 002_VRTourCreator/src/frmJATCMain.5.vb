@@ -172,6 +172,7 @@ Partial Public Class frmJATCMain
                     cbxMoveDir.Text = CurrentPano.AutopathMovementDir.ToString 'left or right
 
                     txlPanoTitel.Text = CurrentPano.Titel
+                    txtDescription.Text = CurrentPano.Description
                     If CurrentPano.Projection = Pano_2.ProjectionType.panoSphere Then
                         radEquirect.Checked = True
                     Else
@@ -219,9 +220,9 @@ Partial Public Class frmJATCMain
 
                     'Intialize values for the map
                     If MyTour.HasMap Then
-                        ' IVP and FPP share the same two text boxes. For any other output format
-                        ' these boxes keep their previous text.
-                        If MyTour.OutputFormat.ToUpper = "IVP" Then
+                        ' IVP, IVPPRO and FPP share the same two text boxes. For any other output
+                        ' format these boxes keep their previous text.
+                        If MyTour.OutputFormat.ToUpper = "IVP" Or MyTour.OutputFormat.ToUpper = "IVPPRO" Then
                             txtMapPosIVP_X.Text = MyTour.GetMap.MapPositionIVP.X
                             txtMapPosIVP_Y.Text = MyTour.GetMap.MapPositionIVP.Y
                         ElseIf MyTour.OutputFormat.ToUpper = "FPP" Then

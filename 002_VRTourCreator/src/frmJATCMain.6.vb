@@ -237,6 +237,8 @@ Partial Public Class frmJATCMain
 			cbxLinkDestPano.Items.Add("-----")
 			cbxLinkNadirPano.Items.Add("-----")
 
+			' Filled as at startup: no basedir prompt while loading, then the basedir is checked.
+			m_bIsLoading = True
 			txlBaseDir.Text = MyTour.Settings.General.Basedir
 			txlTitel.Text = MyTour.Settings.General.TourTitle
 			txlStartseite.Text = MyTour.Settings.General.Startpage
@@ -254,6 +256,8 @@ Partial Public Class frmJATCMain
 				Case "FPP"
 					radFPP.Checked = True
 			End Select
+			m_bIsLoading = False
+			VerifyBaseDir()
 
 			cbxMoveDir.DataSource = [Enum].GetNames(GetType(Pano_2.MovementDir))
 			chkAutoMovement.CheckState = CheckState.Unchecked
@@ -408,6 +412,7 @@ Partial Public Class frmJATCMain
 						Dim targetpath As String 'We will copy the file to the /common folder
 						targetpath = MyTour.Settings.General.Basedir
 						targetpath = Path.Combine(targetpath, "common")
+						Directory.CreateDirectory(targetpath)
 						System.IO.File.Copy(OpenFileDialog1.FileName, Path.Combine(targetpath, fname), True)
 						ReportLog.Append("Copied " + fname + " to " + targetpath)
 						imgFilePath = Path.Combine(targetpath, fname)

@@ -390,6 +390,7 @@ Partial Public Class frmJATCMain
 	End Sub
 
 	Public Sub ChkAutoBlendMaskClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+		If Not CurrentPano Is Nothing Then CurrentPano.ADRAutoMask = sender.checked
 		If sender.checked Then
 			btnADRLoadMaskImage.Enabled = False
 		Else

@@ -85,9 +85,9 @@ Partial Public Class frmJATCMain
                         FileName = IO.Path.GetFileName(OpenFileDialog1.FileName)
                         sBaseDir = MyTour.Settings.General.Basedir
                         sBaseDir = IO.Path.Combine(sBaseDir, "common")
+                        IO.Directory.CreateDirectory(sBaseDir)
                         ' Overwrite is on, so a file of the same name already in common is
-                        ' replaced. If the common folder does not exist, the copy throws and the
-                        ' error is reported.
+                        ' replaced.
                         IO.File.Copy(OpenFileDialog1.FileName, IO.Path.Combine(sBaseDir, FileName), True)
                         ReportLog.Append("Copied " & FileName & " to " & sBaseDir)
                         sFile = IO.Path.Combine(sBaseDir, FileName)
