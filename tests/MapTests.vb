@@ -52,10 +52,13 @@ Public Class MapTests
             Raise(f.btnNew, "Click", EventArgs.Empty)
             Ctl(Of TextBox)(f, "txtMapAlphaValue").Text = "70"
             Raise(Ctl(Of TextBox)(f, "txtMapAlphaValue"), "Leave", EventArgs.Empty)
+            f.radLeftTop.Checked = True
             Raise(f.btnDel, "Click", EventArgs.Empty)
             Raise(f.btnNew, "Click", EventArgs.Empty)
             Dim map As Pano_2 = frmJATCMain.MyTour.GetMap()
             Assert.True(map.IsMap)
+            Assert.Equal(0, map.MapPositionSPiV)
+            Assert.False(f.radLeftTop.Checked)
             Assert.Equal("50", Ctl(Of TextBox)(f, "txtMapAlphaValue").Text)
             Assert.Equal(CStr(frmJATCMain.MyTour.Settings.General.ViewerHeight), f.txtPTVViewer_Height.Text)
             Assert.Equal(CStr(frmJATCMain.MyTour.Settings.General.ViewerWidth), f.txtPTVViewer_Width.Text)

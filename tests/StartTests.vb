@@ -28,6 +28,10 @@ Public Class SessionTests
     Public Sub SettingsWrittenOnCloseAreReadAtNextStart()
         Dim settingsFile As String = Path.Combine(Application.StartupPath, "jatc.srl")
         Dim shipped As String = File.ReadAllText(settingsFile)
+        ' what the window's message loop meets while it closes (Mono validates every box then)
+        Dim closeErrors As New List(Of Exception)
+        Dim onError As New Threading.ThreadExceptionEventHandler(Sub(s, e) closeErrors.Add(e.Exception))
+        AddHandler Application.ThreadException, onError
         Try
             Using f As New frmJATCMain()
                 f.Show()
@@ -37,12 +41,14 @@ Public Class SessionTests
                 frmJATCMain.MyTour.Settings.PTV.HSMap.ApplyCompass = True
                 f.Close()
             End Using
+            Assert.Empty(closeErrors)
             Using f As New frmJATCMain()
                 f.Show()
                 Assert.Equal("tour.html", f.txlStartseite.Text)
                 Assert.True(frmJATCMain.MyTour.Settings.PTV.HSMap.ApplyCompass)
             End Using
         Finally
+            RemoveHandler Application.ThreadException, onError
             File.WriteAllText(settingsFile, shipped)
         End Try
     End Sub

@@ -454,22 +454,29 @@ Partial Public Class frmJATCMain
         End If
         Me.txlmaxFOV.Text = CType(Me.txlmaxFOV.Text, Single)
     End Sub
+    ' The five camera boxes store on Validated, which Mono also raises for every box when the
+    ' window closes, with or without a pano.
     Private Sub txlCameraPan_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If CurrentPanoID = "" Then Return
         ' Non-numeric pan text leaves the stored pan unchanged.
         If IsNumeric(Me.txlCameraPan.Text) Then
             CurrentPano.CameraPan = CSng(Me.txlCameraPan.Text)
         End If
     End Sub
     Private Sub txlCameraTilt_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If CurrentPanoID = "" Then Return
         CurrentPano.CameraTilt = CSng(Me.txlCameraTilt.Text)
     End Sub
     Private Sub txlFOV_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If CurrentPanoID = "" Then Return
         CurrentPano.FOV = CSng(Me.txlFOV.Text)
     End Sub
     Private Sub txlminFOV_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If CurrentPanoID = "" Then Return
         CurrentPano.minFOV = CSng(Me.txlminFOV.Text)
     End Sub
     Private Sub txlmaxFOV_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If CurrentPanoID = "" Then Return
         CurrentPano.maxFOV = CSng(Me.txlmaxFOV.Text)
     End Sub
 

@@ -237,7 +237,7 @@ Partial Public Class frmJATCMain
 
                         ' MapPositionSPiV numbers a 3 by 3 grid row by row from the top left: 1 to
                         ' 3 is the top row, 4 to 6 the middle and 7 to 9 the bottom. Any other
-                        ' value leaves the radio buttons as they were.
+                        ' value (a new map has 0) shows no cell.
                         Select Case MyTour.GetMap.MapPositionSPiV
                             Case 1 : radLeftTop.Checked = True
                             Case 2 : radCenterTop.Checked = True
@@ -248,6 +248,10 @@ Partial Public Class frmJATCMain
                             Case 7 : radLeftBottom.Checked = True
                             Case 8 : radCenterBottom.Checked = True
                             Case 9 : radRightBottom.Checked = True
+                            Case Else
+                                For Each c As Control In gBoxMapPos.Controls
+                                    If TypeOf c Is RadioButton Then CType(c, RadioButton).Checked = False
+                                Next
                         End Select
 
                         txtMapAlphaValue.Text = CurrentPano.MapAlphaValue.ToString
