@@ -74,6 +74,10 @@ Public Class MapTests
     <Fact>
     Public Sub DeclinationBoxesKeepLinkedPanoValuePerFormat()
         Using f As frmJATCMain = StartForm(NewBasedir())
+            ' left before any pano is there, as at a fresh start: nothing to store it on
+            f.CtrlPanoDisplay.Clear()
+            f.txtCompassDeclination.Text = "5"
+            Raise(f.txtCompassDeclination, "LostFocus", EventArgs.Empty)
             Dim room As Pano_2 = MapLinkedToRoom(f)
             Dim map As Pano_2 = frmJATCMain.MyTour.GetPano("map")
             For Each c As String() In {New String() {"SPIV", "45", "-45"}, New String() {"FPP", "270", "-90"}}

@@ -15,6 +15,10 @@ Public Class PanoTests
             Assert.Equal("170", cylinder.VFOV.ToString())
             Assert.Equal("ahall_one", frmJATCMain.CurrentPanoID)
             Assert.Equal(900, f.CtrlPanoDisplay.ImageWidth)
+            ' a pano whose image is gone leaves the shown one in place, still drawable
+            File.Delete(Path.Combine(frmJATCMain.MyTour.Settings.General.Basedir, "hall one.jpg"))
+            CallPrivate(f, "SetActivePano", sphere.ID, 0)
+            Assert.Equal(900, f.CtrlPanoDisplay.ImageWidth)
         End Using
     End Sub
 End Class

@@ -66,7 +66,7 @@ Public Class PlayerOutputTests
     ''' <summary>
     ''' Runs a writer in a culture with a decimal comma.
     ''' </summary>
-    Private Shared Sub InGerman(ByVal write As Action)
+    Friend Shared Sub InGerman(ByVal write As Action)
         Dim was As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
@@ -121,7 +121,8 @@ Public Class PlayerOutputTests
     Public Sub PurePlayerProMapButtonsPanoramaFilesAndFlatImage()
         Build(Function(x) x.radPurePlayerPro)
         File.Copy(Path.Combine(PreviewTests.PluginFolder, "gui.xml"), Path.Combine(basedir, "gui.xml"))
-        IVPPro.WriteMap(map)
+        Assert.True(IVPPro.WriteMap(map))
+        Assert.True(IVPPro.WriteMainHTML(frmJATCMain.MyTour, hall.ID))
         InGerman(Sub()
                      Assert.True(IVPPro.WritePanorama(hall))
                      Assert.True(IVPPro.WritePanorama(room))
@@ -137,6 +138,11 @@ Public Class PlayerOutputTests
         Assert.Contains("tilt=""-90.0"" roll=""30.0""", hallXml)
         Assert.Contains("<vertex pan=""20.0"" tilt=""10.0"" />", hallXml)
         Assert.Contains("<vertex pan=""-20.0"" tilt=""-10.0"" />", hallXml)
+        ' a hotspot image that is no image fails the pano
+        File.WriteAllText(Path.Combine(basedir, "hs.jpg"), "not an image")
+        Using errorBoxes As New ModalCloser()
+            Assert.False(IVPPro.WritePanorama(hall))
+        End Using
     End Sub
 
     <Fact>
@@ -147,6 +153,11 @@ Public Class PlayerOutputTests
         Assert.Contains("<param name=shotspot0 value="" x200 y100 a260 b120 q i'maphs.jpg'", html)
         Assert.Contains("{hotspot0= x10 y20 a42 b52 q i'hs.jpg'", html)
         Assert.Contains(" u'page.htm' t'_blank'}", html)
+        ' with no start page set there is no file to write
+        frmJATCMain.MyTour.Settings.General.Startpage = Nothing
+        Using errorBoxes As New ModalCloser()
+            Assert.False(PTViewer.WriteMainHTML(frmJATCMain.MyTour, ""))
+        End Using
     End Sub
 
     <Fact>

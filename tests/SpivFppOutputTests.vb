@@ -73,7 +73,13 @@ Public Class SpivFppOutputTests
     Public Sub FppWritesSoundHotspotPolygonOutlineAndAutoHotspots()
         Using f As frmJATCMain = StartForm(NewBasedir()), errorBoxes As New ModalCloser()
             Dim t As Tour_2 = BuildTour(f)
-            FPP.WriteMainXML(t, "")
+            ' room turns on its own, and the map placed at 10,20 has a polygon from its point 50,50
+            t.GetPano("room").Autopath = True
+            t.GetPano("room").AutopathMovement = -2.5F
+            Dim map As Pano_2 = t.GetMap()
+            map.MapPositionFPP = New Point(10, 20)
+            map.AddHotspot(NewHotspot(2, "hall", New PointF(-90, 45), New PointF(0, 45), New PointF(0, -45)))
+            PlayerOutputTests.InGerman(Sub() Assert.True(FPP.WriteMainXML(t, "")))
             Dim doc As New XmlDocument()
             doc.Load(Path.Combine(t.Settings.General.Basedir, "pano.xml"))
             Dim sound As String = "//global/spot[@id='hs_sound_room_0']"
@@ -83,6 +89,8 @@ Public Class SpivFppOutputTests
             Assert.Equal("img/hs_hall_0_mask_ol.gif", outline)
             Assert.True(File.Exists(Path.Combine(t.Settings.General.Basedir, outline)))
             Assert.StartsWith("loadPano(panoName=room&", Attr(doc, "//global/spot[@id='hs_hall_1']/@onClick"))
+            Assert.Contains("&speed=-2.5;", Attr(doc, "//global/box[@id='hs_hall_0']/@onClick"))
+            Assert.Equal("60 70", Attr(doc, "//global/box[@id='hs_map_2']/@staticX") & " " & Attr(doc, "//global/box[@id='hs_map_2']/@staticY"))
             Assert.StartsWith("loadPano(panoName=hall&", Attr(doc, "//global/spot[@id='hs_room_1']/@onClick"))
         End Using
     End Sub

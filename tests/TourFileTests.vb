@@ -135,4 +135,47 @@ Public Class TourFileTests
             Next
         End Using
     End Sub
+
+    <Fact>
+    Public Sub FilesThatCannotBeOpenedLeaveTheOpenTourEditable()
+        Dim basedir As String = Path.Combine(Path.GetTempPath(), "jatc" & Guid.NewGuid().ToString("N"), "tour")
+        Dim projectFile As FieldInfo = GetType(frmJATCMain).GetField("m_ProjectFile", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Dim loading As FieldInfo = GetType(frmJATCMain).GetField("m_bIsLoading", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Using f As frmJATCMain = StartPlain(basedir), boxes As New ModalCloser()
+            ' a tour whose pano folder is gone, in a basedir where no replacement can be written
+            Dim gone As String = Path.Combine(basedir, "gone.jt2")
+            AddPano(f, "gone/a.jpg")
+            projectFile.SetValue(f, gone)
+            f.ToolStripMenuItem_SaveTour_Click(Ctl(Of ToolStripMenuItem)(f, "saveToolStripMenuItem"), EventArgs.Empty)
+            Directory.Delete(Path.Combine(basedir, "gone"), True)
+            projectFile.SetValue(f, "")
+            Dim open As Tour_2 = frmJATCMain.MyTour
+            CallPrivate(f, "LoadTourFromFile", gone)
+            Assert.Same(open, frmJATCMain.MyTour)
+            Assert.Equal("", projectFile.GetValue(f))
+            Assert.False(CBool(loading.GetValue(f)))
+
+            ' a file holding anything but a tour is not built
+            Dim other As String = Path.Combine(basedir, "other.jt2")
+            Using fs As New FileStream(other, FileMode.Create)
+                Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(fs, New DeserializeProbe())
+            End Using
+            CallPrivate(f, "LoadTourFromFile", other)
+            Assert.False(DeserializeProbe.Built)
+            Assert.Same(open, frmJATCMain.MyTour)
+        End Using
+    End Sub
+End Class
+
+''' <summary>
+''' Notes when an instance is built from a file.
+''' </summary>
+<Serializable()>
+Public Class DeserializeProbe
+    Public Shared Built As Boolean
+
+    <Runtime.Serialization.OnDeserialized()>
+    Private Sub Deserialized(ByVal context As Runtime.Serialization.StreamingContext)
+        Built = True
+    End Sub
 End Class

@@ -61,13 +61,14 @@ Public Class ctrlPanoDisplay
         Dim imgFile As String = ""
         Try
             imgFile = Path.Combine(pPano.Parent.Settings.General.BaseDir, pPano.ImageFile)
+            Dim img As Image = Bitmap.FromFile(imgFile)
             If (Not Me.Image Is Nothing) Then Me.Image.Dispose()
-            Me.Image = Bitmap.FromFile(imgFile)
+            Me.Image = img
             ' This fits the image to the control width. Example: control 800, image 4000 gives
             ' 0.2.
             Me.Zoom = Me.Width / Me.Image.Width 'Assign the width to the zoom value so that everything is snug and even in terms of the picturebox 
-            ' m_Pano is only replaced after the image loads, so a failed load keeps the previous
-            ' pano reference.
+            ' m_Pano and the old image are only replaced after the image loads, so a failed load
+            ' keeps showing the previous pano.
             m_Pano = pPano
         Catch ex As Exception
             Return "Error loading image from:" & vbCrLf & imgFile
@@ -221,6 +222,7 @@ Public Class ctrlPanoDisplay
         Else
             ' Translate prepends by default, so the scroll offset is divided by zoom here. It is
             ' then scaled back up by the zoom. AutoScrollPosition is zero or negative.
+            If Not m_mx Is Nothing Then m_mx.Dispose()
             m_mx = New Matrix(m_zoom, 0.0F, 0.0F, m_zoom, 0.0F, 0.0F)
             m_mx.Translate(AutoScrollPosition.X / m_zoom, AutoScrollPosition.Y / m_zoom)
             e.Graphics.Transform = m_mx
@@ -255,6 +257,7 @@ Public Class ctrlPanoDisplay
 
                 p.Width = w
                 If x = m_Pano.CurrentHSID Then
+                    p.Dispose()
                     p = New Pen(Color.Red)
                     p.Width = w
                 End If
@@ -267,7 +270,7 @@ Public Class ctrlPanoDisplay
                     Next
                     gr.DrawLine(p, hs(hs.Count - 1), hs(0))
                 End If
-
+                p.Dispose()
             Next
         Catch ex As Exception
             Exit Sub

@@ -79,6 +79,7 @@ Public Class FPP
             sw.Close()
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError("Could not create " & path.ToString)
+            If sw IsNot Nothing Then sw.Close()
             Return False
         End Try
 
@@ -347,7 +348,7 @@ Public Class FPP
             frmJATCMain.ReportLog.ShowError(ex.Message & vbCrLf & ex.StackTrace.ToString)
             Return False
         End Try
-
+        Return True
     End Function
 
     ''' <summary>
@@ -453,7 +454,11 @@ Public Class FPP
                         iY = 0
                     End If
                 Else
-
+                    ' A polygon's box starts at the top-left corner of its outline, which is
+                    ' where the mask writer put pCenter.
+                    pImage = ctrlPanoDisplay.Deg2XY(pCenter, p.ImgSize, 180, "SPIV")
+                    iX = p.MapPositionFPP.X
+                    iY = p.MapPositionFPP.Y
                 End If
 
                 With pXML
@@ -538,7 +543,7 @@ Public Class FPP
                             End If
                             If p.Parent.GetPano(targetPan).Autopath = True Then
                                 Dim speed As Single = p.Parent.GetPano(targetPan).AutopathMovement
-                                .WriteAttributeString("onClick", "loadPano(panoName=" & targetPan & "&pan=" & pan.ToString("0.0", nfi) & "&speed=" & speed.ToString & ";external.autorotator.disabled=0;)")
+                                .WriteAttributeString("onClick", "loadPano(panoName=" & targetPan & "&pan=" & pan.ToString("0.0", nfi) & "&speed=" & speed.ToString(nfi) & ";external.autorotator.disabled=0;)")
                             Else
                                 .WriteAttributeString("onClick", "loadPano(panoName=" & targetPan & "&pan=" & pan.ToString("0.0", nfi) & ";external.autorotator.disabled+=1;)")
                             End If

@@ -310,7 +310,7 @@
     Public Property SoundRadius() As Integer
         Get
             If m_Res_1 Is Nothing Then
-                Return 90
+                Return 100
             Else
                 Dim split() As String = m_Res_1.Split(";")
                 ' The sixth field is the sound radius. It must be integer text, or CType throws.

@@ -30,6 +30,7 @@ Class IVP
             s.Close()
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError("Could not create " & myfilename.ToString)
+            If s IsNot Nothing Then s.Close()
             Return False
         End Try
         Return True

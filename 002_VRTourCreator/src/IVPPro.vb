@@ -56,6 +56,7 @@ Class IVPPro
             frmJATCMain.ReportLog.ShowError("Could not create " & f.ToString)
             Return False
         End Try
+        Return True
     End Function
 
     ''' <summary>
@@ -344,7 +345,9 @@ Class IVPPro
             xmlMapDoc = Nothing
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & vbNewLine & ex.StackTrace.ToString)
+            Return False
         End Try
+        Return True
     End Function
 #End Region
 
@@ -467,6 +470,7 @@ Class IVPPro
 
                         bmpHSIcon = New Bitmap(Path.Combine(p.Parent.Settings.General.Basedir, bg))
                         shapeHS = bmpHSIcon.Size
+                        bmpHSIcon.Dispose()
                         ' This is the same scaling as the map: a 32 px icon on a 3600 px wide pano
                         ' gives 3.2.
                         uwidth.Width = shapeHS.Width * (360 / p.ImgSize.Width)
@@ -714,6 +718,8 @@ Class IVPPro
             End With
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & vbNewLine & ex.StackTrace.ToString)
+            If Not xmlWriter Is Nothing Then xmlWriter.Close()
+            Return False
         End Try
         Return True
     End Function

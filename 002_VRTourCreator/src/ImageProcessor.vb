@@ -231,6 +231,8 @@ Public Class ImageProcessor
             gOutput.Dispose()
 
             bmpOutput.Save(sOutput, Imaging.ImageFormat.Jpeg)
+            bmpOutput.Dispose()
+            bmpInput.Dispose()
 
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & vbCrLf & ex.StackTrace.ToString)
@@ -266,6 +268,8 @@ Public Class ImageProcessor
             gOutput.Dispose()
 
             bmpOutput.Save(sOutput, Imaging.ImageFormat.Jpeg)
+            bmpOutput.Dispose()
+            bmpInput.Dispose()
 
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & vbCrLf & ex.StackTrace.ToString)

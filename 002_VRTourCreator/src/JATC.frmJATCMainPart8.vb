@@ -272,6 +272,7 @@ Partial Public Class frmJATCMain
                 Return m_XMLDoc
             Catch ex As Exception
                 ReportLog.ShowError("Error reading property xmldoc" & ex.Message)
+                m_XMLDoc = Nothing
             End Try
         End Get
     End Property
@@ -310,7 +311,7 @@ Partial Public Class frmJATCMain
             Dim deserializer As New Xml.Serialization.XmlSerializer(m_JATCSettings.GetType)
             m_JATCSettings = CType(deserializer.Deserialize(fs), JATCSettings)
             fs.Close()
-        Catch ex As System.Runtime.Serialization.SerializationException
+        Catch ex As InvalidOperationException
             ReportLog.ShowError("Failed to deserialize. Reason: " & ex.Message)
             fs.Close()
         End Try

@@ -122,7 +122,7 @@ Class PTViewer
             psw.Close()
 
         Catch myError As Exception
-            frmJATCMain.ReportLog.ShowError("Could not create " & sHTMLFile.ToString)
+            frmJATCMain.ReportLog.ShowError("Could not create " & sHTMLFile)
             ' The file may be partly written, and it is left in place.
             If psw IsNot Nothing Then psw.Close()
             psw = Nothing
@@ -266,6 +266,7 @@ Class PTViewer
             'get the size of the hotspot-image
             mpFullImg = New Bitmap(System.IO.Path.Combine(p.Parent.Settings.General.Basedir, sImgHS))
             psizeFullImg = mpFullImg.Size
+            mpFullImg.Dispose()
             'Write the pano to main html-file...
             If bStatic Then
                 sHS = "<param name=shotspot" & i & " value="""
@@ -328,6 +329,7 @@ Class PTViewer
             'get the size of the hotspot-image
             mpFullImg = New Bitmap(System.IO.Path.Combine(p.Parent.Settings.General.Basedir, sHSFullImg))
             sizeFullImg = mpFullImg.Size
+            mpFullImg.Dispose()
             'Write label of hotspot
             sHS = "{hotspot" & p.NoOfHotspots & "="
             ' Maps pan -180..180 and tilt 90..-90 onto 0..100, so pan 0 and tilt -90 give X50

@@ -685,7 +685,7 @@ Public Class Pano_2
         m_FlatImage = Nothing
         m_FlatImages = New ArrayList
         ' The subpath keeps the separators of relFn. Only the setter converts backslashes.
-        m_SubPath = System.IO.Path.GetDirectoryName(relFn)
+        m_SubPath = If(relFn = "", "", System.IO.Path.GetDirectoryName(relFn))
         m_Hotspots = New ArrayList
         m_Titel = "Titel"
         m_Autor = "Autor"

@@ -205,6 +205,7 @@ Partial Public Class frmJATCMain
             Try
                 Dim MyBinaryFormatter As New _
                 System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                MyBinaryFormatter.Binder = New TourFileBinder
                 MyTour = CType(MyBinaryFormatter.Deserialize(myStream), Tour_2)
                 myStream.Close()
 
@@ -321,6 +322,9 @@ Partial Public Class frmJATCMain
                                                & strFilename & vbNewLine & _
                                                 "Could not create replacement file. Cannot recover from error.")
                         MyTour = old_Tour
+                        m_ProjectFile = old_ProjectFile
+                        Me.saveToolStripMenuItem.Enabled = old_SaveEnabled
+                        Me.m_bIsLoading = False
                         Exit Sub
                     End If
                     ReportLog.Append("Pano not found, replaced:" & strFilename)
@@ -379,7 +383,7 @@ Partial Public Class frmJATCMain
     End Sub
 
     Private Sub txtCompassDeclination_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCompassDeclination.LostFocus
-        If m_bIsLoading Then Exit Sub
+        If m_bIsLoading Or CurrentPanoID = "" Then Exit Sub
 
         If IsNumeric(txtCompassDeclination.Text) Then
             ' The box shows the value converted as in SetActivePano; convert it back to 0..360.
@@ -696,5 +700,22 @@ Partial Public Class frmJATCMain
             MyTour.GetMap.MapPositionSPiV = 6
         End If
     End Sub
+
+    ''' <summary>
+    ''' A project file may only hold the tour's own classes and the lists, points, sizes and
+    ''' colours in their fields; any other type ends the load with a SerializationException.
+    ''' </summary>
+    Private Class TourFileBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+        Private Shared ReadOnly Allowed As Type() = {GetType(ArrayList), GetType(Point), GetType(PointF), GetType(Size), GetType(SizeF), GetType(Color)}
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim t As Type = Type.GetType(typeName & ", " & assemblyName)
+            If t Is Nothing OrElse Not (t.Assembly Is GetType(Tour_2).Assembly OrElse Array.IndexOf(Allowed, t) >= 0) Then
+                Throw New System.Runtime.Serialization.SerializationException("Not a tour file type: " & typeName)
+            End If
+            Return t
+        End Function
+    End Class
 
 End Class

@@ -398,8 +398,9 @@ Public Class SPIV
 
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & Chr(13) & Chr(10) & ex.StackTrace.ToString)
+            Return False
         End Try
-
+        Return True
     End Function
 
 
@@ -552,9 +553,8 @@ Public Class SPIV
                 End If
 
                 ' write cap & nadir if selected
-                ' if it is a global cap, we use this if
-                ' no Flatimage is associated with the given Pano
-                ' otherwise we use the local one
+                ' a global cap is used for every pano, as in the other formats;
+                ' only without one is the pano's own cap used
                 ' if both flags are false, no cap/nadir is used
                 If p.Parent.FlatImage IsNot Nothing Then
                     WriteCap(pXMLObj, p, p.Parent.FlatImage)

@@ -163,15 +163,15 @@ Public Class clsThumbGallery
                     If System.IO.File.Exists(navImage) = False Then
                         frmJATCMain.ReportLog.ShowError("You did not specified a navigation image for the thumb gallery." & _
                                                         "Please go to the thumb gallery tab and define valid navigation images.")
-                    End If
-
-                    ' The image is opened only to read its pixel size for w and h. It is
-                    ' disposed right after, which releases the file.
-                    Dim bmp As Bitmap = CType(Bitmap.FromFile(navImage), Bitmap)
-                    If bmp IsNot Nothing Then
-                        .WriteAttributeString("w", bmp.Width.ToString)
-                        .WriteAttributeString("h", bmp.Height.ToString)
-                        bmp.Dispose()
+                    Else
+                        ' The image is opened only to read its pixel size for w and h. It is
+                        ' disposed right after, which releases the file.
+                        Dim bmp As Bitmap = CType(Bitmap.FromFile(navImage), Bitmap)
+                        If bmp IsNot Nothing Then
+                            .WriteAttributeString("w", bmp.Width.ToString)
+                            .WriteAttributeString("h", bmp.Height.ToString)
+                            bmp.Dispose()
+                        End If
                     End If
 
                     'controls end
@@ -188,8 +188,9 @@ Public Class clsThumbGallery
 
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & vbNewLine & ex.StackTrace.ToString)
+            Return False
         End Try
-
+        Return True
     End Function
 
 End Class

@@ -98,7 +98,7 @@ Partial Public Class frmJATCMain
             chkIsSoundHotspot.Checked = False
             chkIsDirectionalSound.Checked = False
             ' Sound controls are enabled only for FPP or SPIV output.
-            If MyTour.Settings.General.OutputFormat = "FPP" Or MyTour.Settings.General.OutputFormat = "SPIV" Then
+            If MyTour.Settings.General.OutputFormat.ToUpper = "FPP" Or MyTour.Settings.General.OutputFormat.ToUpper = "SPIV" Then
                 chkIsSoundHotspot.Enabled = True
                 chkIsDirectionalSound.Enabled = True
                 txtSoundAmbient.Enabled = True

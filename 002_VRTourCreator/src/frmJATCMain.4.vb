@@ -408,11 +408,11 @@ Partial Public Class frmJATCMain
     End Sub
 
     Private Sub txlCameraTilt_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
-        ' Non-numeric tilt becomes 0; any value beyond +/-90 becomes 90.
+        ' Non-numeric tilt becomes 0; any value beyond +/-90 becomes 90 with its sign.
         If Not IsNumeric(Me.txlCameraTilt.Text) Then
             Me.txlCameraTilt.Text = 0
         ElseIf Math.Abs(CDbl(Me.txlCameraTilt.Text)) > 90 Then
-            Me.txlCameraTilt.Text = 90
+            Me.txlCameraTilt.Text = 90 * Math.Sign(CDbl(Me.txlCameraTilt.Text))
         End If
         ' Round trip through Single normalises the text, e.g. "045" becomes "45".
         Me.txlCameraTilt.Text = CType(Me.txlCameraTilt.Text, Single)

@@ -282,7 +282,10 @@ Partial Public Class frmJATCMain
                         ' default settings. It is kept only in m_ADRMask and is not written to a
                         ' file here.
                         If File.Exists(Path.Combine(MyTour.Settings.General.Basedir, imgpath)) Then
-                            m_ADRMask = New Bitmap(Path.Combine(MyTour.Settings.General.Basedir, imgpath))
+                            ' A copy, so "save blend mask" can write back to this file.
+                            Using maskFile As New Bitmap(Path.Combine(MyTour.Settings.General.Basedir, imgpath))
+                                m_ADRMask = New Bitmap(maskFile)
+                            End Using
                         Else
                             'Create a ADR mask with default settings
                             Dim ImgProc As New ImageProcessor

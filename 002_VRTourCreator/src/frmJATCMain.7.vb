@@ -183,7 +183,8 @@ Partial Public Class frmJATCMain
 			' disposed.
 			If Not img Is Nothing Then img.Dispose()
 			btnADRSaveBlendMask.Enabled = True
-
+			' As after the mean blur, the blurred mask is the new base for the contrast.
+			tBarContrast.Value = 10
 		Catch ex As Exception
 			ReportLog.ShowError(ex.Message & ControlChars.NewLine & ex.StackTrace.ToString)
 		End Try
@@ -305,8 +306,10 @@ Partial Public Class frmJATCMain
 				End If
 				relPath = filename.Remove(0, MyTour.Settings.General.Basedir.Length + 1)
 				' A loaded mask replaces the base mask. Recording its name below makes a later
-				' save write back to this same file.
-				m_ADRMask = New Bitmap(Path.Combine(MyTour.Settings.General.Basedir, relPath))
+				' save write back to this same file, so the mask is a copy that leaves the file free.
+				Using maskFile As New Bitmap(Path.Combine(MyTour.Settings.General.Basedir, relPath))
+					m_ADRMask = New Bitmap(maskFile)
+				End Using
 				PicBoxADRMask.Image = m_ADRMask
 				CurrentPano.ADRMaskImageFilename = relPath
 			End If

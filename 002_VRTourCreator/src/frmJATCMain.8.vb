@@ -125,6 +125,7 @@ Partial Public Class frmJATCMain
         ' The viewer gets a snapshot of the log text taken at the moment of the double-click.
         frmDisplay.LogMsg = tbxMessage.Text
         frmDisplay.ShowDialog()
+        frmDisplay.Dispose()
     End Sub
 
     Public Sub TxtMapAlphaValueLeave(ByVal sender As Object, ByVal e As System.EventArgs)
