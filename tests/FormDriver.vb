@@ -45,9 +45,17 @@ Public Class ModalCloser
     Public Answers As String() = {}
     Public Pick As String
 
+    ' A window is answered one tick after it first shows, once Mono's file dialog has listed
+    ' its folder; pressing Open while it still reads the images can hang it.
+    Private m_Shown As Form
+
     Private Sub m_Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_Timer.Tick
         For Each frm As Form In Application.OpenForms
             If Not TypeOf frm Is frmJATCMain Then
+                If frm IsNot m_Shown Then
+                    m_Shown = frm
+                    Exit For
+                End If
                 Seen.Add(frm.GetType().Name)
                 Dim buttons As New List(Of Control)
                 Dim nameBox As Control = Find(frm, buttons)

@@ -21,4 +21,25 @@ Public Class PanoTests
             Assert.Equal(900, f.CtrlPanoDisplay.ImageWidth)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub NewButtonTakesPanosFromABasedirEndingInASeparator()
+        Dim basedir As String = Path.Combine(Path.GetTempPath(), "jatc" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Using f As New frmJATCMain(), dialogs As New ModalCloser()
+            f.Show()
+            Application.DoEvents()
+            ' PurePlayer, so the basedir needs no dswmedia; then the basedir as a folder dialog
+            ' gives a drive's root, with its separator
+            Raise(f.radPurePlayer, "Click", EventArgs.Empty)
+            Directory.CreateDirectory(basedir)
+            f.txlBaseDir.Text = basedir
+            dialogs.Pick = MakeImage(basedir, "hall.jpg", 400, 200)
+            dialogs.Answers = {"Open", "OK"}
+            f.TabControl1.SelectedTab = f.TabPano
+            f.TabControlPano.SelectedTab = f.TabPanoPano
+            Raise(f.TabControlPano, "Click", EventArgs.Empty)
+            Raise(f.btnNew, "Click", EventArgs.Empty)
+            Assert.Equal("hall.jpg", frmJATCMain.MyTour.GetPano("hall").ImageFile)
+        End Using
+    End Sub
 End Class

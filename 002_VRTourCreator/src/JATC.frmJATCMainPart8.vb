@@ -544,7 +544,7 @@ Partial Public Class frmJATCMain
                 ' Strips the basedir plus one separator to get a path relative to the basedir,
                 ' e.g. basedir "C:\tour" (7 chars) and file "C:\tour\img\cap.png" remove 8 chars
                 ' and leave "img\cap.png".
-                relfilename = OpenFileDialog1.FileName.Remove(0, MyTour.Settings.General.Basedir.Length + 1)
+                relfilename = OpenFileDialog1.FileName.Remove(0, MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
                 myFlatImage = New FlatImage(relfilename)
                 ' The checkbox decides whether the cap image applies to the whole tour or only to
                 ' the current pano.

@@ -80,7 +80,7 @@ Partial Public Class frmJATCMain
                         ' Strips the basedir plus one separator to get the path relative to
                         ' basedir, e.g. basedir "C:\tour" (7 chars) and "C:\tour\a.jpg" give
                         ' "a.jpg". Each name must start with basedir and one separator.
-                        newPanoFn = newFNs.Item(i).Remove(0, MyTour.Settings.General.Basedir.Length + 1)
+                        newPanoFn = newFNs.Item(i).Remove(0, MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
                         Dim tmpPano As Pano_2
                         tmpPano = New Pano_2(newPanoFn, MyTour)
                         newID = tmpPano.ID

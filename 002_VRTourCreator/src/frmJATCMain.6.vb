@@ -421,7 +421,7 @@ Partial Public Class frmJATCMain
 					End If
 				End If
 				'imported to MyTour.Settings.General.Basedir, so we create the relatiove path and save it
-				Dim relimgFilePath As String = imgFilePath.Remove(0, MyTour.Settings.General.Basedir.Length + 1)
+				Dim relimgFilePath As String = imgFilePath.Remove(0, MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
 				CType(sender, PictureBox).AutoSize = False
 
 				Dim nImgSize As Integer = CType(sender, PictureBox).Width

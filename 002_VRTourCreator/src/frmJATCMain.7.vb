@@ -64,12 +64,12 @@ Partial Public Class frmJATCMain
 				End If
 				'IMPORTANT
 				relPath = ""
-				' Removes the base directory plus one separator character, so this assumes Basedir
-				' has no trailing separator. For example, with Basedir "C:\tour" (7 characters)
+				' Removes the base directory, less any trailing separator, plus one separator
+				' character. For example, with Basedir "C:\tour" (7 characters)
 				' and file "C:\tour\img\dark.jpg", Remove(0, 8) gives "img\dark.jpg". The branches
 				' above guarantee the file starts with Basedir, either by the prefix check or by
 				' copying it there.
-				relPath = filename.Remove(0, MyTour.Settings.General.Basedir.Length + 1)
+				relPath = filename.Remove(0, MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
 				CurrentPano.ApplyADR = True
 				CurrentPano.ADRDarkImageFilename = relPath
 
@@ -304,7 +304,7 @@ Partial Public Class frmJATCMain
 				Else
 					filename = OpenFileDialog1.FileName
 				End If
-				relPath = filename.Remove(0, MyTour.Settings.General.Basedir.Length + 1)
+				relPath = filename.Remove(0, MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
 				' A loaded mask replaces the base mask. Recording its name below makes a later
 				' save write back to this same file, so the mask is a copy that leaves the file free.
 				Using maskFile As New Bitmap(Path.Combine(MyTour.Settings.General.Basedir, relPath))

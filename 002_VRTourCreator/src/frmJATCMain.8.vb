@@ -99,7 +99,7 @@ Partial Public Class frmJATCMain
                 ' "C:\tour" and file "C:\tour\common\left.png" give "common\left.png". This relies
                 ' on the prefix check above having matched, or on sFile having been built from the
                 ' basedir.
-                sResult = sFile.Remove(0, MyTour.Settings.General.Basedir.Length + 1)
+                sResult = sFile.Remove(0, MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
                 Dim sTextbox As String = sender.Name
                 Dim aTextbox() As Control
                 ' The target textbox is found by swapping "btn" for "txt" in the button name,
@@ -165,7 +165,7 @@ Partial Public Class frmJATCMain
                 Else
                     sFile = OpenFileDialog1.FileName
                 End If
-                sResult = sFile.Remove(0, MyTour.Settings.General.Basedir.Length + 1)
+                sResult = sFile.Remove(0, MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
                 ' The textbox shows forward slashes, while the hotspot is given the path as it was
                 ' cut from sFile.
                 txtSoundFile.Text = sResult.Replace("\", "/")

@@ -100,7 +100,7 @@ Public Partial Class frmSettingsFPP
                     frmJATCMain.ReportLog.Notify("Selected file must be placed in basedir or subfolder")
                     Exit Sub
                 End If
-                Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.Length + 1)
+                Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
                 lstPlugins.Items.Add(filePath.Replace("\", "/"))
             End If
         Catch ex As Exception
@@ -145,7 +145,7 @@ Public Partial Class frmSettingsFPP
                     Exit Sub
                 End If
                 ' Basedir plus one separator is cut off, leaving a path relative to basedir.
-                Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.Length + 1)
+                Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
                 Dim targetTextbox As String = sender.Name
                 Me.Controls.Find(targetTextbox.Replace("btn", "txt"), True)(0).Text = filePath.Replace("\", "/")
             End If

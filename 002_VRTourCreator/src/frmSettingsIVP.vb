@@ -133,7 +133,7 @@ Partial Public Class frmSettingsIVP
         ' The +1 also drops the separator after Basedir. For example, Basedir "C:/tour" and a pick
         ' of "C:\tour\gui\skin.xml" remove 8 characters, leaving "gui\skin.xml", which is stored
         ' as "gui/skin.xml".
-        Dim file As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.Length + 1)
+        Dim file As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
         txtIVUFile.Text = file.Replace("\", "/")
       End If
     Catch ex As System.Exception
@@ -192,7 +192,7 @@ Partial Public Class frmSettingsIVP
         End If
         ' Same relative-path step as for the GUI file: Basedir's length plus one separator is cut
         ' from the front.
-        Dim file As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.Length + 1)
+        Dim file As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
         txtMapHSImageIVP.Text = file.Replace("\", "/")
 
       End If
@@ -263,7 +263,7 @@ Partial Public Class frmSettingsIVP
           Exit Sub
         End If
         ' The stored image path is relative to Basedir, with forward slashes.
-        Dim file As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.Length + 1)
+        Dim file As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
         txtHSImage.Text = file.Replace("\", "/")
       End If
     Catch ex As system.Exception

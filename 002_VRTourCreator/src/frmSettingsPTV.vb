@@ -90,7 +90,7 @@ Public Partial Class frmSettingsPTV
                 ' "C:\tour\gui\ptv.xml", the first 8 characters are removed, giving "gui\ptv.xml",
                 ' which is stored as "gui/ptv.xml". The StartsWith check above guarantees this
                 ' prefix is present.
-                Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.Length + 1)
+                Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
                 txtGUIFile.Text = filePath.Replace("\", "/")
             End If
         Catch ex As Exception
@@ -132,7 +132,7 @@ Public Partial Class frmSettingsPTV
                     frmJATCMain.ReportLog.Notify("Selected file must be placed in basedir or subfolder")
                     Exit Sub
                 End If
-                Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.Length + 1)
+                Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
                 Dim HSPanoTextbox As String = sender.Name
                 ' The target textbox is found by swapping "btn" for "txt" in the button's name
                 ' (btnMapHSImage -> txtMapHSImage), so paired controls must keep matching names.

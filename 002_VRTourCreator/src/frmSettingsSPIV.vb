@@ -104,7 +104,7 @@ Public Partial Class frmSettingsSPIV
                     Exit Sub
                 End If
                 ' Basedir plus one separator is cut off, leaving a path relative to basedir.
-                Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.Length + 1)
+                Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
                 Dim targetTextbox As String = sender.Name
                 Me.Controls.Find(targetTextbox.Replace("btn", "txt"), True)(0).Text = filePath.Replace("\", "/")
             End If
