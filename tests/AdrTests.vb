@@ -10,12 +10,6 @@ Public Class AdrTests
     ''' <summary>
     ''' The form on a fresh basedir with its Panoramas tab open: SetActivePano fills only the open tab.
     ''' </summary>
-    Private Shared Function StartOnPanoTab() As frmJATCMain
-        Dim f As frmJATCMain = StartForm(NewBasedir())
-        f.TabControl1.SelectedTab = f.TabPano
-        Return f
-    End Function
-
     Private Shared Function MainXml() As String
         SPIV.WriteMainXML(frmJATCMain.MyTour)
         Return File.ReadAllText(Path.Combine(frmJATCMain.MyTour.Settings.General.Basedir, "main.xml"))

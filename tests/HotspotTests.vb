@@ -3,12 +3,6 @@
 ''' pano settings (projection, VFOV, first pano).
 ''' </summary>
 Public Class HotspotTests
-    Private Shared Function OnPanoTab() As frmJATCMain
-        Dim f As frmJATCMain = StartForm(NewBasedir())
-        f.TabControl1.SelectedTab = f.TabPano
-        Return f
-    End Function
-
     Private Shared Sub ClickThumb(ByVal f As frmJATCMain, ByVal p As Pano_2)
         Raise(f.PanelPanolist.Controls("pb_" & p.ID), "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
     End Sub
@@ -39,7 +33,7 @@ Public Class HotspotTests
 
     <Fact>
     Public Sub MouseOnDisplayDrawsHotspotsWhereClicked()
-        Using f As frmJATCMain = OnPanoTab()
+        Using f As frmJATCMain = StartOnPanoTab()
             AddPano(f, "hall.jpg", 400, 200)
             Dim d As ctrlPanoDisplay = f.CtrlPanoDisplay
             d.Zoom = 0.5F
@@ -81,7 +75,7 @@ Public Class HotspotTests
 
     <Fact>
     Public Sub ReselectedHotspotKeepsItsLinkAndSoundControls()
-        Using f As frmJATCMain = OnPanoTab()
+        Using f As frmJATCMain = StartOnPanoTab()
             AddPano(f, "hall.jpg")
             NewHotspot(f)
             NewHotspot(f)
@@ -110,7 +104,7 @@ Public Class HotspotTests
 
     <Fact>
     Public Sub HotspotTakesItsLinkTitleAndANumberOfItsOwn()
-        Using f As frmJATCMain = OnPanoTab()
+        Using f As frmJATCMain = StartOnPanoTab()
             AddPano(f, "room.jpg").Titel = "Living room"
             Dim hall As Pano_2 = AddPano(f, "hall.jpg")
             NewHotspot(f)
@@ -137,7 +131,7 @@ Public Class HotspotTests
 
     <Fact>
     Public Sub OwnHotspotImageFromOutsideTheBasedirIsCopiedToCommon()
-        Using f As frmJATCMain = OnPanoTab(), dialogs As New ModalCloser()
+        Using f As frmJATCMain = StartOnPanoTab(), dialogs As New ModalCloser()
             Dim basedir As String = frmJATCMain.MyTour.Settings.General.Basedir
             AddPano(f, "hall.jpg")
             NewHotspot(f)
@@ -152,7 +146,7 @@ Public Class HotspotTests
 
     <Fact>
     Public Sub CtrlKeyReleaseEndsOverwrite()
-        Using f As frmJATCMain = OnPanoTab()
+        Using f As frmJATCMain = StartOnPanoTab()
             Raise(f.TabControl1, "KeyDown", New KeyEventArgs(Keys.ControlKey Or Keys.Control))
             Assert.True(Ctl(Of Boolean)(f, "m_CtrlKeyIsPressed"))
             Raise(f.TabControl1, "KeyUp", New KeyEventArgs(Keys.ControlKey))
@@ -172,7 +166,7 @@ Public Class HotspotTests
 
     <Fact>
     Public Sub CameraAndDescriptionBoxesStoreWhatTheyShow()
-        Using f As frmJATCMain = OnPanoTab()
+        Using f As frmJATCMain = StartOnPanoTab()
             Dim a As Pano_2 = AddPano(f, "a.jpg")
             Dim b As Pano_2 = AddPano(f, "b.jpg")
             ClickThumb(f, a)
@@ -196,7 +190,7 @@ Public Class HotspotTests
 
     <Fact>
     Public Sub PanoSettingsAreStoredAndSurviveSelection()
-        Using f As frmJATCMain = OnPanoTab(), errorBoxes As New ModalCloser()
+        Using f As frmJATCMain = StartOnPanoTab(), errorBoxes As New ModalCloser()
             Dim a As Pano_2 = AddPano(f, "a.jpg", 400, 200)
             Dim b As Pano_2 = AddPano(f, "b.jpg", 400, 200)
             Dim c As Pano_2 = AddPano(f, "c.jpg", 900, 200)

@@ -34,6 +34,12 @@ Public Module TestTour
         Return f
     End Function
 
+    Public Function StartOnPanoTab() As frmJATCMain
+        Dim f As frmJATCMain = StartForm(NewBasedir())
+        f.TabControl1.SelectedTab = f.TabPano
+        Return f
+    End Function
+
     ''' <summary>
     ''' What NewPano does with each chosen file; an image of that size is made first.
     ''' </summary>
