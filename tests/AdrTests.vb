@@ -80,7 +80,7 @@ Public Class AdrTests
             Assert.False(p.ADRAutoMask)
             CallPrivate(f, "SetActivePano", p.ID, 0)
             Assert.False(auto.Checked)
-            ' Selecting the ADR tab sets the buttons again (Program.vb), and so does ticking the box.
+            ' Selecting the ADR tab sets the buttons again (frmJATCMain.NadirAndTourFile.vb), and so does ticking the box.
             tabs.SelectedTab = Ctl(Of TabPage)(f, "TabPanoADR")
             Raise(tabs, "Click", EventArgs.Empty)
             Assert.True(loadMask.Enabled)
