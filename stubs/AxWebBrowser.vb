@@ -1,6 +1,6 @@
 ' Stand-in for AxSHDocVw.AxWebBrowser, the Windows web-browser ActiveX control of the preview pane:
 ' there is no COM and no browser to embed here. It only shows which page it was handed.
-Namespace AxSHDocVw
+Namespace Global.AxSHDocVw
     Public Class AxWebBrowser
         Inherits System.Windows.Forms.Label
         Implements System.ComponentModel.ISupportInitialize

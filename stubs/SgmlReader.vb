@@ -1,7 +1,7 @@
 ' Stand-in for Sgml.SgmlReader, the SGML/HTML reader that the WriteMainHTMLFromTemplate functions
 ' copy a template start page with; that library is not served here. HtmlAgilityPack parses the
 ' page, and this class walks its nodes in document order as an XmlReader-like stream.
-Namespace Sgml
+Namespace Global.Sgml
     Public Class SgmlReader
         ' HTML's empty elements: they come with no end element.
         Private Shared ReadOnly EmptyElements() As String = {"area", "base", "basefont", "br", "col", "embed", "frame", "hr", "img", "input", "isindex", "link", "meta", "param"}
