@@ -114,7 +114,7 @@ Class IVP
             writer.Close()
             sr.Close()
         Catch ex As Exception
-            frmJATCMain.ReportLog.ShowError(ex.Message & Chr(13) & Chr(10) & ex.StackTrace.ToString)
+            frmJATCMain.ReportLog.ShowError(ex.Message & vbCrLf & ex.StackTrace.ToString)
             Return False
         End Try
         Return True
@@ -422,7 +422,7 @@ Class IVP
 
 
         Catch ex As Exception
-            frmJATCMain.ReportLog.ShowError(ex.Message & Chr(13) & Chr(10) & ex.StackTrace.ToString)
+            frmJATCMain.ReportLog.ShowError(ex.Message & vbCrLf & ex.StackTrace.ToString)
             ' The stream is closed on error, so the partial file is released and not left locked.
             If stream IsNot Nothing Then stream.Close()
             Return False

@@ -246,7 +246,7 @@ Public Class SPIV
             objReader.Close()
 
         Catch ex As Exception
-            frmJATCMain.ReportLog.ShowError(ex.Message & Chr(13) & Chr(10) & ex.StackTrace.ToString)
+            frmJATCMain.ReportLog.ShowError(ex.Message & vbCrLf & ex.StackTrace.ToString)
             Return (False)
         End Try
 
@@ -397,7 +397,7 @@ Public Class SPIV
 
 
         Catch ex As Exception
-            frmJATCMain.ReportLog.ShowError(ex.Message & Chr(13) & Chr(10) & ex.StackTrace.ToString)
+            frmJATCMain.ReportLog.ShowError(ex.Message & vbCrLf & ex.StackTrace.ToString)
             Return False
         End Try
         Return True
@@ -640,7 +640,7 @@ Public Class SPIV
 
             End With 'pxmlObj
         Catch ex As Exception
-            frmJATCMain.ReportLog.ShowError(ex.Message & Chr(13) & Chr(10) & ex.StackTrace.ToString)
+            frmJATCMain.ReportLog.ShowError(ex.Message & vbCrLf & ex.StackTrace.ToString)
         End Try
     End Sub
 
@@ -1181,7 +1181,7 @@ Public Class SPIV
                 .WriteEndElement() 'uigroup
             End With
         Catch e As Exception
-            frmJATCMain.ReportLog.ShowError(e.Message & Chr(13) & Chr(10) & e.StackTrace.ToString)
+            frmJATCMain.ReportLog.ShowError(e.Message & vbCrLf & e.StackTrace.ToString)
         End Try
     End Sub
 
@@ -1287,7 +1287,7 @@ Public Class SPIV
                 End If
             End With
         Catch e As Exception
-            frmJATCMain.ReportLog.ShowError(e.Message & Chr(13) & Chr(10) & e.StackTrace.ToString)
+            frmJATCMain.ReportLog.ShowError(e.Message & vbCrLf & e.StackTrace.ToString)
         End Try
     End Sub
 #End Region

@@ -337,8 +337,8 @@ Public Class clsJATCTools
             ' An unknown OutputFormat leaves sPluginDir as Nothing, and Directory.Exists returns
             ' False for it. The message is then shown but no settings dialog matches.
             If System.IO.Directory.Exists(sPluginDir) = False Then
-                MsgBox("Ressource dir is not valid. Please select dir with plugin." & Chr(13) & Chr(10) & _
-                    "Will now open settings dialog." & Chr(13) & Chr(10) & _
+                MsgBox("Ressource dir is not valid. Please select dir with plugin." & vbCrLf & _
+                    "Will now open settings dialog." & vbCrLf & _
                     "Need help? Press 'F1' on opened settings dialog.", MsgBoxStyle.ApplicationModal + MsgBoxStyle.Exclamation, "JATC")
 
                 Select Case frmJATCMain.MyTour.Settings.General.OutputFormat

@@ -205,7 +205,7 @@ Partial Public Class frmJATCMain
 		End Try
 	End Sub
 
-	Public Sub BtnADRBlurMaskResetClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Public Sub BtnADRMaskResetClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 		Try
 			Dim img As Image = PicBoxADRDarkImage.Image
 			Dim imgProc As New ImageProcessor

@@ -76,7 +76,7 @@ Partial Public Class frmJATCMain
                 ' or separator do not make a file inside the basedir look outside it.
                 If Not OpenFileDialog1.FileName.Replace("\", "/").ToUpper.StartsWith(MyTour.Settings.General.Basedir.Replace("\", "/").ToUpper) Then
                     ReportLog.Notify("Selected file must be placed in basedir or subfolder")
-                    Dim iResult As MsgBoxResult = MsgBox("Selected file is not in basedir." & Chr(13) & Chr(10) & "Copy file to current basedir /common?", MsgBoxStyle.OkCancel, "Select image")
+                    Dim iResult As MsgBoxResult = MsgBox("Selected file is not in basedir." & vbCrLf & "Copy file to current basedir /common?", MsgBoxStyle.OkCancel, "Select image")
                     If iResult = MsgBoxResult.Cancel Then
                         Exit Sub
                     Else
@@ -100,16 +100,16 @@ Partial Public Class frmJATCMain
                 ' on the prefix check above having matched, or on sFile having been built from the
                 ' basedir.
                 sResult = sFile.Remove(0, MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
-                Dim sTextbox As String = sender.Name
+                Dim sButtonName As String = sender.Name
                 Dim aTextbox() As Control
                 ' The target textbox is found by swapping "btn" for "txt" in the button name,
                 ' searching nested containers too. If no control matches, aTextbox(0) throws and
                 ' the error is reported by the Catch below.
-                aTextbox = Me.Controls.Find(sTextbox.Replace("btn", "txt"), True)
+                aTextbox = Me.Controls.Find(sButtonName.Replace("btn", "txt"), True)
                 aTextbox(0).Text = sResult
                 ' Any button whose name lacks "LEFT" (in any case) sets the right image, so this
                 ' handler serves exactly the two navigation buttons.
-                If sTextbox.ToUpper.Contains("LEFT") Then
+                If sButtonName.ToUpper.Contains("LEFT") Then
                     MyTour.Settings.Gallery.NavImageLeft = sResult.Replace("\", "/")
                 Else
                     MyTour.Settings.Gallery.NavImageRight = sResult.Replace("\", "/")
@@ -149,7 +149,7 @@ Partial Public Class frmJATCMain
                 Dim sResult As String
                 Dim sFile As String
                 If Not OpenFileDialog1.FileName.Replace("\", "/").ToUpper.StartsWith(MyTour.Settings.General.Basedir.Replace("\", "/").ToUpper) Then
-                    Dim iResult As MsgBoxResult = MsgBox("Selected file is not in basedir." & Chr(13) & Chr(10) & "Copy file to current basedir /common?", MsgBoxStyle.OkCancel, "Select sound")
+                    Dim iResult As MsgBoxResult = MsgBox("Selected file is not in basedir." & vbCrLf & "Copy file to current basedir /common?", MsgBoxStyle.OkCancel, "Select sound")
                     If iResult = MsgBoxResult.Cancel Then
                         Exit Sub
                     Else

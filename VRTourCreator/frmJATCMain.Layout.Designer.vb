@@ -1869,7 +1869,7 @@ Partial Class frmJATCMain
         Me.btnADRMaskReset.TabIndex = 5
         Me.ToolTip1.SetToolTip(Me.btnADRMaskReset, "Reset all changes of mask")
         Me.btnADRMaskReset.UseVisualStyleBackColor = True
-        AddHandler Me.btnADRMaskReset.Click, AddressOf Me.BtnADRBlurMaskResetClick
+        AddHandler Me.btnADRMaskReset.Click, AddressOf Me.BtnADRMaskResetClick
         '
         'txtADRMin
         '

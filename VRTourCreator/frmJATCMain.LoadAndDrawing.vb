@@ -25,7 +25,6 @@ Partial Public Class frmJATCMain
             Dim args As String()
             Dim currentDirectory As String
             Dim bTourFileExists As Boolean
-            Dim MoveDirection As Pano_2.MovementDir
 
             args = System.Environment.GetCommandLineArgs()
 
@@ -81,7 +80,7 @@ Partial Public Class frmJATCMain
             CtrlPanoDisplay.DrawHotspots = True
 
             '/* Nadir */
-            cbxMoveDir.DataSource = System.Enum.GetNames(MoveDirection.GetType)
+            cbxMoveDir.DataSource = System.Enum.GetNames(GetType(Pano_2.MovementDir))
             chkAutoMovement.CheckState = System.Windows.Forms.CheckState.Unchecked
             ' Setting Unchecked when the box is already unchecked raises no event, so the handler
             ' is called directly to apply that state.
@@ -309,11 +308,9 @@ Partial Public Class frmJATCMain
     Private Sub CtrlPanoDisplay_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Try
             If CtrlPanoDisplay.Image IsNot Nothing Then
-                Dim CoordsRaw As Point
                 Dim CoordsDeg As PointF
                 Dim CoordsPixel As Point
 
-                CoordsRaw = CtrlPanoDisplay.MouseCoordsRAW
                 CoordsPixel = CtrlPanoDisplay.MouseCoordsPixel
                 CoordsDeg = CtrlPanoDisplay.MouseCoordsDEG
 
@@ -365,17 +362,17 @@ Partial Public Class frmJATCMain
                 Dim CoordsCenter As Point
                 CoordsAtMouseUpEvent = CtrlPanoDisplay.MouseCoordsPixel
                 CoordsCenter = CoordsAtMouseDownEvent
-                '/* Getting radius in pixel & degree*/
-                Dim RadiusDegree As PointF = ctrlPanoDisplay.XY2Deg(CoordsAtMouseUpEvent, CtrlPanoDisplay.ImageSize, CtrlPanoDisplay.VFOV, "SPIV")
+                '/* Getting radius in degree*/
+                Dim EdgePointDeg As PointF = ctrlPanoDisplay.XY2Deg(CoordsAtMouseUpEvent, CtrlPanoDisplay.ImageSize, CtrlPanoDisplay.VFOV, "SPIV")
                 Dim Middlepoint As PointF = ctrlPanoDisplay.XY2Deg(CoordsCenter, CtrlPanoDisplay.ImageSize, CtrlPanoDisplay.VFOV, "SPIV")
-                ' Despite the name, this is the distance between the two degree points, rounded by
+                ' The distance between the two degree points, rounded by
                 ' CInt. For example, centre (10,5) and edge (13,9) give sqrt(9+16) = 5, which the
                 ' minimum below raises to 6.
-                Dim RadiusPixel As Integer = CInt(Math.Sqrt((Middlepoint.X - RadiusDegree.X) ^ 2 + (Middlepoint.Y - RadiusDegree.Y) ^ 2))
+                Dim RadiusDeg As Integer = CInt(Math.Sqrt((Middlepoint.X - EdgePointDeg.X) ^ 2 + (Middlepoint.Y - EdgePointDeg.Y) ^ 2))
 
                 '/* Minimal radius for point */
-                If RadiusPixel < 6 Then
-                    RadiusPixel = 6
+                If RadiusDeg < 6 Then
+                    RadiusDeg = 6
                 End If
 
                 '/* Saving Coords */
@@ -383,7 +380,7 @@ Partial Public Class frmJATCMain
                 ptlistDEG.Add(Middlepoint)
                 ctrlPanoDisplay.CurrentPano.GetHotspot(CurrentHSID).Shape = ptlist.Clone
                 ctrlPanoDisplay.CurrentPano.GetHotspot(CurrentHSID).ShapeDEG = ptlistDEG.Clone
-                ctrlPanoDisplay.CurrentPano.GetHotspot(CurrentHSID).Radius = RadiusPixel
+                ctrlPanoDisplay.CurrentPano.GetHotspot(CurrentHSID).Radius = RadiusDeg
 
                 '/* reset drawing stage (mouse down and up) variables */
                 ptlistDEG.Clear()

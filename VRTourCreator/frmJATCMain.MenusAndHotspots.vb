@@ -95,9 +95,7 @@ Partial Public Class frmJATCMain
 	Private Sub txtMapPosIVP_Y_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMapPosIVP_Y.Leave
 		If m_bIsLoading Then Return
 		If IsNumeric(txtMapPosIVP_X.Text) And IsNumeric(txtMapPosIVP_Y.Text) Then
-			Dim ptNew As Point
-			ptNew = New Point(CInt(txtMapPosIVP_X.Text), CInt(txtMapPosIVP_Y.Text))
-			CurrentPano.MapPositionIVP = ptNew
+			CurrentPano.MapPositionIVP = New Point(CInt(txtMapPosIVP_X.Text), CInt(txtMapPosIVP_Y.Text))
 		End If
 	End Sub
 
@@ -424,12 +422,12 @@ Partial Public Class frmJATCMain
 				Dim relimgFilePath As String = imgFilePath.Remove(0, MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
 				CType(sender, PictureBox).AutoSize = False
 
-				Dim nImgSize As Integer = CType(sender, PictureBox).Width
+				Dim nImgWidth As Integer = CType(sender, PictureBox).Width
 				Dim nImgHeight As Integer = CType(sender, PictureBox).Height
 
 				Dim imgproc As New ImageProcessor
 				Dim fittedImg As Image
-				fittedImg = imgproc.FitImage(New Bitmap(OpenFileDialog1.FileName), nImgSize, nImgHeight)
+				fittedImg = imgproc.FitImage(New Bitmap(OpenFileDialog1.FileName), nImgWidth, nImgHeight)
 				sender.Image = fittedImg
 				Select Case sender.tag.tolower()
 					Case "base"

@@ -8,7 +8,7 @@ Partial Public Class frmJATCMain
 
             If m_bIsLoading Then Exit Sub
 
-            '● set flat image link pano
+            ' set flat image link pano
             If CurrentPanoID = "" Then Exit Sub
 
             If Not MyTour.FlatImage Is Nothing Then
@@ -308,16 +308,14 @@ Partial Public Class frmJATCMain
             'iterate through all panos (load images)
             For i = 0 To MyTour.NoOfPanos - 1
 
-                Dim myNewPano As Pano_2 = MyTour.GetPanoAt(i)
-
                 'load pano image
                 strFilename = IO.Path.Combine(MyTour.Settings.General.Basedir, MyTour.GetPanoAt(i).ImageFile)
 
                 Me.ReportLog.Append("Loading pano:" & strFilename)
 
                 If IO.File.Exists(strFilename) = False Then
-                    Dim pi As New ImageProcessor
-                    If pi.MakeDummyPano(strFilename, 200, 100) = False Then
+                    Dim imgProc As New ImageProcessor
+                    If imgProc.MakeDummyPano(strFilename, 200, 100) = False Then
                         ReportLog.ShowError("Error loading image:" & vbNewLine _
                                                & strFilename & vbNewLine & _
                                                 "Could not create replacement file. Cannot recover from error.")
@@ -336,8 +334,8 @@ Partial Public Class frmJATCMain
 
                 bm.Dispose()
 
-                Dim ptListDEG As PointF
-                Dim ptListSPiV As Point
+                Dim ptDeg As PointF
+                Dim ptPixel As Point
                 Dim coords As New ArrayList
 
 
@@ -346,17 +344,17 @@ Partial Public Class frmJATCMain
                 cbxLinkDestPano.Items.Add(MyTour.GetPanoAt(i).ID)
                 cbxLinkNadirPano.Items.Add(MyTour.GetPanoAt(i).ID)
 
-                '● iterate through all hotspots
+                ' iterate through all hotspots
                 For j = 0 To MyTour.GetPanoAt(i).NoOfHotspots - 1
 
                     coords.Clear()
 
                     'convert hotspot coords to DEG, then DEG to SPiV
-                    For Each ptListDEG In MyTour.GetPanoAt(i).GetHotspot(j).ShapeDEG
+                    For Each ptDeg In MyTour.GetPanoAt(i).GetHotspot(j).ShapeDEG
 
-                        ptListSPiV = ctrlPanoDisplay.Deg2XY(ptListDEG, bm_size, MyTour.GetPanoAt(i).VFOV, "SPIV")
+                        ptPixel = ctrlPanoDisplay.Deg2XY(ptDeg, bm_size, MyTour.GetPanoAt(i).VFOV, "SPIV")
 
-                        coords.Add(ptListSPiV)
+                        coords.Add(ptPixel)
 
                     Next
 
@@ -536,7 +534,7 @@ Partial Public Class frmJATCMain
                 End If
 
                 If chkApplyADR.Checked Then
-                    ' ●set important ADR settings enabled based on radio button choice
+                    ' set important ADR settings enabled based on radio button choice
                     PicBoxADRDarkImage.Enabled = True
                     PicBoxADRMask.Enabled = True
                     tBarContrast.Enabled = False

@@ -1,5 +1,3 @@
-Imports ctrlPanoDisplay.clsPanoDisplayCtrl
-
 Partial Public Class frmJATCMain
     Inherits System.Windows.Forms.Form
 
@@ -139,15 +137,13 @@ Partial Public Class frmJATCMain
 
     Private Sub btnMakeTour_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMakeTour.Click
         Dim nr As Integer
-        Dim SubFolder As String
-
-        Dim myBoolDummy As New System.Collections.ArrayList
+        Dim FirstPanoID As String
 
         ReportLog.Clear()
         ReportLog.Append("Writing tour")
         Try
 
-            ' At least one pano is needed; SubFolder below falls back to the first one in the
+            ' At least one pano is needed; FirstPanoID below falls back to the first one in the
             ' list.
             If MyTour.NoOfPanos < 1 Then
                 ReportLog.Append("No panos, no tour. First add some panos.")
@@ -160,9 +156,9 @@ Partial Public Class frmJATCMain
 
             '===== set id of first pano 
             If MyTour.IDOfFirstPano <> "" Then
-                SubFolder = MyTour.IDOfFirstPano
+                FirstPanoID = MyTour.IDOfFirstPano
             Else
-                SubFolder = MyTour.GetPanoAt(0).ID
+                FirstPanoID = MyTour.GetPanoAt(0).ID
             End If
             If radPurePlayer.Checked = True Then
                 For nr = 0 To MyTour.NoOfPanos - 1
@@ -170,7 +166,7 @@ Partial Public Class frmJATCMain
                     ' are skipped. Map panos also pass through WritePanorama here.
                     If Not IVP.WritePanorama(MyTour.GetPanoAt(nr)) Then Exit Sub
                 Next nr
-                IVP.WriteMainHTML(MyTour, SubFolder, "", "")
+                IVP.WriteMainHTML(MyTour, FirstPanoID, "", "")
                 '-------------Preview-------------------------------------------
                 AxWebBrowser_Prv.Navigate(System.IO.Path.Combine(MyTour.Settings.General.Basedir, MyTour.Settings.General.Startpage))
 
@@ -183,14 +179,14 @@ Partial Public Class frmJATCMain
                         If Not IVPPro.WritePanorama(MyTour.GetPanoAt(nr)) Then Exit Sub
                     End If
                 Next nr
-                IVPPro.WriteMainHTML(MyTour, SubFolder, "", "")
+                IVPPro.WriteMainHTML(MyTour, FirstPanoID, "", "")
                 '-------------Preview-------------------------------------------
                 AxWebBrowser_Prv.Navigate(System.IO.Path.Combine(MyTour.Settings.General.Basedir, MyTour.Settings.General.Startpage))
 
             ElseIf radSPIV.Checked = True Then
                 ' SPi-V and FPP write the tour XML before the HTML page.
                 SPIV.WriteMainXML(MyTour, "")
-                SPIV.WriteMainHTML(MyTour, SubFolder, "", "")
+                SPIV.WriteMainHTML(MyTour, FirstPanoID, "", "")
                 '------------Gallery---------------------------------------------------
                 If MyTour.Settings.Gallery.CreateGallery Then
                     Dim thumb As New clsThumbGallery
@@ -200,12 +196,12 @@ Partial Public Class frmJATCMain
                 AxWebBrowser_Prv.Navigate(System.IO.Path.Combine(MyTour.Settings.General.Basedir, MyTour.Settings.General.Startpage))
 
             ElseIf radPTviewer.Checked = True Then
-                PTViewer.WriteMainHTML(MyTour, SubFolder, "", "", "")
+                PTViewer.WriteMainHTML(MyTour, FirstPanoID, "", "", "")
                 '-------------Preview-------------------------------------------
                 AxWebBrowser_Prv.Navigate(System.IO.Path.Combine(MyTour.Settings.General.Basedir, MyTour.Settings.General.Startpage))
             ElseIf radFPP.Checked = True Then
                 FPP.WriteMainXML(MyTour, "")
-                FPP.WriteMainHTML(MyTour, SubFolder, "", "")
+                FPP.WriteMainHTML(MyTour, FirstPanoID, "", "")
                 '------------Gallery---------------------------------------------------
                 If MyTour.Settings.Gallery.CreateGallery Then
                     Dim thumb As New clsThumbGallery

@@ -1,7 +1,6 @@
 Option Strict On
 Option Explicit On
 
-Imports VRTourCreator.VRCommon
 Imports System.Windows.Forms
 
 Public Partial Class frmJATCMain
