@@ -47,7 +47,7 @@ Public Class FPP
                     sw.WriteLine(" </td></tr>")
                 ElseIf t.Settings.Gallery.Position.ToUpper = "T" Then
                     sw.WriteLine(" <tr><td>")
-                    InsertGalleryMovie(sw, t, CInt(w), CInt(t.Settings.Gallery.GalleryHeight.ToString))
+                    InsertGalleryMovie(sw, t, CInt(w), t.Settings.Gallery.GalleryHeight)
                     sw.WriteLine(" </td></tr>")
                     sw.WriteLine(" <tr><td>")
                     InsertPanoMovie(sw, t, CInt(w), CInt(h), pName)
@@ -56,7 +56,7 @@ Public Class FPP
                     sw.WriteLine(" <tr><td>")
                     ' On the left and right, GalleryHeight is used as the gallery width, and the
                     ' gallery takes the pano's height.
-                    InsertGalleryMovie(sw, t, CInt(t.Settings.Gallery.GalleryHeight.ToString), CInt(h))
+                    InsertGalleryMovie(sw, t, t.Settings.Gallery.GalleryHeight, CInt(h))
                     sw.WriteLine(" </td>")
                     sw.WriteLine(" <td>")
                     InsertPanoMovie(sw, t, CInt(w), CInt(h), pName)
@@ -66,7 +66,7 @@ Public Class FPP
                     InsertPanoMovie(sw, t, CInt(w), CInt(h), pName)
                     sw.WriteLine(" </td>")
                     sw.WriteLine(" <td>")
-                    InsertGalleryMovie(sw, t, CInt(t.Settings.Gallery.GalleryHeight.ToString), CInt(h))
+                    InsertGalleryMovie(sw, t, t.Settings.Gallery.GalleryHeight, CInt(h))
                     sw.WriteLine(" </td></tr>")
                 End If
 
@@ -139,7 +139,7 @@ Public Class FPP
     ''' cylconverter element.
     ''' </summary>
     Public Shared Function WriteMainXML(ByVal t As Tour_2, Optional ByVal curPano As String = "") As Boolean
-        Dim curPanoIsFirst, bUseStaticHotspots As Boolean
+        Dim curPanoIsFirst As Boolean
         Dim i, k As Integer
         Dim p As Pano_2, path As String
 
@@ -219,7 +219,7 @@ Public Class FPP
                     If t.HasMap = True Then
                         ' VB's "/" always gives a Double, so a MapAlphaValue of 0-100 becomes 0-1.
                         ' Example: 50 becomes 0.5 and is written "0.5".
-                        Dim mapAlphaFPP As Double = CDbl(t.GetMap.MapAlphaValue / 100)
+                        Dim mapAlphaFPP As Double = t.GetMap.MapAlphaValue / 100
                         .WriteAttributeString("onload", "alpha=0; alpha=1,500;_map.alpha=" & mapAlphaFPP.ToString("0.0", nfi) & ",500")
                     Else
                         .WriteAttributeString("onload", "alpha=0; alpha=1,500;")
@@ -370,7 +370,7 @@ Public Class FPP
         Dim strHoverImg, strTintColorHover As String
 
         Dim iX, iY As Integer
-        Dim darHeight, darWidth As Double
+        Dim darHeight As Double
 
         Dim intOriHeight As Integer
         Dim imgOri As Bitmap
@@ -533,19 +533,19 @@ Public Class FPP
 
                     'Write onClick event
                     If p.GetHotspot(i).Action = Hotspot_2.HotspotAction.loadpano Then
-                        Dim targetPan As String = p.GetHotspot(i).LinkedPano
-                        If Not IsNothing(p.Parent.GetPano(targetPan)) Then
+                        Dim targetPano As String = p.GetHotspot(i).LinkedPano
+                        If Not IsNothing(p.Parent.GetPano(targetPano)) Then
                             Dim pan As Single = p.GetHotspot(i).OpenView
                             ' A Single compared with Nothing is compared with 0, so an open view
                             ' of exactly 0 falls back to the target pano's camera pan.
                             If pan = Nothing Then
-                                pan = p.Parent.GetPano(targetPan).CameraPan
+                                pan = p.Parent.GetPano(targetPano).CameraPan
                             End If
-                            If p.Parent.GetPano(targetPan).Autopath = True Then
-                                Dim speed As Single = p.Parent.GetPano(targetPan).AutopathMovement
-                                .WriteAttributeString("onClick", "loadPano(panoName=" & targetPan & "&pan=" & pan.ToString("0.0", nfi) & "&speed=" & speed.ToString(nfi) & ";external.autorotator.disabled=0;)")
+                            If p.Parent.GetPano(targetPano).Autopath = True Then
+                                Dim speed As Single = p.Parent.GetPano(targetPano).AutopathMovement
+                                .WriteAttributeString("onClick", "loadPano(panoName=" & targetPano & "&pan=" & pan.ToString("0.0", nfi) & "&speed=" & speed.ToString(nfi) & ";external.autorotator.disabled=0;)")
                             Else
-                                .WriteAttributeString("onClick", "loadPano(panoName=" & targetPan & "&pan=" & pan.ToString("0.0", nfi) & ";external.autorotator.disabled+=1;)")
+                                .WriteAttributeString("onClick", "loadPano(panoName=" & targetPano & "&pan=" & pan.ToString("0.0", nfi) & ";external.autorotator.disabled+=1;)")
                             End If
                         End If
 
@@ -595,9 +595,6 @@ Public Class FPP
             pCenter = p.GetHotspot(i).ShapeDEG(0)
             pImage = p.GetHotspot(i).Shape(0)
 
-            Dim width As Integer = 0
-            Dim height As Integer = 0
-
             With pXML
 
                 .WriteWhitespace(vbCrLf)
@@ -643,9 +640,7 @@ Public Class FPP
     End Sub
 
     Public Shared Sub WriteCap(ByRef pXML As XmlWriter, ByVal p As Pano_2, Optional ByVal pFlatImage As FlatImage = Nothing)
-        Dim strTarget, linkedpano As String
-
-        Dim width As Integer = 0
+        Dim linkedpano As String
 
         Try
             Dim ci As New System.Globalization.CultureInfo("en-US", False)

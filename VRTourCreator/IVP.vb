@@ -145,8 +145,8 @@ Class IVP
         Dim myidi As Integer
 
         Dim myhsPos As PointF
-        Dim mypanoTitel As String
-        Dim myheadline, myHTMLTarget As String
+        Dim myLinkedPano As String
+        Dim myHTMLTarget As String
         Dim myHTMLFile As String
 
         Try
@@ -269,13 +269,13 @@ Class IVP
                             End If
                             'Add onclick
                             If p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.loadpano Or p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.showmap Then
-                                mypanoTitel = p.GetHotspot(hindex).LinkedPano
+                                myLinkedPano = p.GetHotspot(hindex).LinkedPano
                                 ' With no linked panorama the click calls loadpano() without
                                 ' arguments.
-                                If mypanoTitel = "" Then
+                                If myLinkedPano = "" Then
                                     .WriteElementString("mouseClick", "loadpano();")
                                 Else
-                                    .WriteElementString("mouseClick", "loadpano(""" & p.Parent.GetPano(mypanoTitel).XMLFile & """, false);")
+                                    .WriteElementString("mouseClick", "loadpano(""" & p.Parent.GetPano(myLinkedPano).XMLFile & """, false);")
                                 End If
                             ElseIf p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.open Then
                                 myHTMLTarget = p.GetHotspot(hindex).Target
@@ -307,11 +307,11 @@ Class IVP
                             End If
                             ' Polygon hotspots, like point hotspots, treat showmap like loadpano.
                             If p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.loadpano Or p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.showmap Then
-                                myheadline = p.GetHotspot(hindex).LinkedPano
-                                If myheadline = "" Then
+                                myLinkedPano = p.GetHotspot(hindex).LinkedPano
+                                If myLinkedPano = "" Then
                                     .WriteElementString("mouseClick", "loadpano();")
                                 Else
-                                    .WriteElementString("mouseClick", "loadpano(""" & p.Parent.GetPano(myheadline).XMLFile & """, false);")
+                                    .WriteElementString("mouseClick", "loadpano(""" & p.Parent.GetPano(myLinkedPano).XMLFile & """, false);")
                                 End If
                             ElseIf p.GetHotspot(hindex).Action = Hotspot_2.HotspotAction.open Then
                                 myHTMLTarget = p.GetHotspot(hindex).Target

@@ -194,8 +194,8 @@ Class IVPPro
         Dim xmlNodeInsertAfter As XmlNode
         Dim xmlComment As XmlNode
         Dim s As String
-        Dim f, g As Double
-        Dim sizci As System.Drawing.Size
+        Dim dOffsetX, dOffsetY As Double
+        Dim sizeIcon As System.Drawing.Size
         Dim i As Integer
         Dim ptHS As System.Drawing.Point
         Dim xmlNamespaceManager As XmlNamespaceManager
@@ -270,12 +270,12 @@ Class IVPPro
             'the size will be used, not position.
 
             bmp = New Bitmap(Path.Combine(p.Parent.Settings.General.Basedir, s))
-            sizci = bmp.Size
+            sizeIcon = bmp.Size
             bmp.Dispose()
 
             ' the given position for the hotspot may be points to its middle. 
-            f = p.MapPositionIVP.X - sizci.Width / 6
-            g = p.MapPositionIVP.Y - sizci.Height / 2
+            dOffsetX = p.MapPositionIVP.X - sizeIcon.Width / 6
+            dOffsetY = p.MapPositionIVP.Y - sizeIcon.Height / 2
 
             For i = 0 To p.NoOfHotspots - 1
                 ' Only the first point of each hotspot's shape is used, so every shape needs at
@@ -290,8 +290,8 @@ Class IVPPro
                 xmlElmHotspot.SetAttribute("layer", "25")
                 xmlElmHotspot.SetAttribute("visible", "false")
                 ' CInt rounds to the nearest integer, with .5 going to the even neighbour.
-                xmlElmHotspot.SetAttribute("posX", CInt(ptHS.X + f))
-                xmlElmHotspot.SetAttribute("posY", CInt(ptHS.Y + g))
+                xmlElmHotspot.SetAttribute("posX", CInt(ptHS.X + dOffsetX))
+                xmlElmHotspot.SetAttribute("posY", CInt(ptHS.Y + dOffsetY))
 
 
                 ' add an image to the hotspot
@@ -358,11 +358,11 @@ Class IVPPro
     ''' </summary>
     Public Shared Function WritePanorama(ByVal p As Pano_2) As Boolean
         Dim xmlWriter As XmlTextWriter
-        Dim sPreview As String
+        Dim sHSColor As String
         Dim i, j As Integer
-        Dim shapeHS As System.Drawing.Size
-        Dim uwidth As SizeF
-        Dim bg As String
+        Dim sizeHSIcon As System.Drawing.Size
+        Dim sizeHSDeg As SizeF
+        Dim sHSImage As String
         Dim sf As String
         Dim fi As FlatImage
         Dim enc As System.Text.Encoding
@@ -430,17 +430,17 @@ Class IVPPro
                 .WriteStartElement("image")
                 .WriteAttributeString("file", p.ImageFile)
                 If p.Parent.Settings.General.CreatePreviewImages Then
-                    Dim relimg As String
-                    Dim absimg As String
-                    Dim prvimgcomplpath As String
-                    relimg = Path.Combine(p.Parent.Settings.General.Basedir, p.ImageFile)
-                    absimg = Path.Combine(p.Parent.Settings.General.Basedir, p.SubPath)
-                    absimg = Path.Combine(absimg, "prv_" & p.BaseImageFile)
-                    prvimgcomplpath = Path.Combine(p.SubPath, "prv_" & p.BaseImageFile)
-                    prvimgcomplpath = prvimgcomplpath.Replace("\", "/")
-                    ImgProcessor.CreatePreviewImage(relimg, absimg, p.Parent.Settings.General.PreviewSizeInPercent)
-                    If File.Exists(absimg) Then
-                        .WriteAttributeString("preview", prvimgcomplpath)
+                    Dim sourceImg As String
+                    Dim previewFile As String
+                    Dim previewUrl As String
+                    sourceImg = Path.Combine(p.Parent.Settings.General.Basedir, p.ImageFile)
+                    previewFile = Path.Combine(p.Parent.Settings.General.Basedir, p.SubPath)
+                    previewFile = Path.Combine(previewFile, "prv_" & p.BaseImageFile)
+                    previewUrl = Path.Combine(p.SubPath, "prv_" & p.BaseImageFile)
+                    previewUrl = previewUrl.Replace("\", "/")
+                    ImgProcessor.CreatePreviewImage(sourceImg, previewFile, p.Parent.Settings.General.PreviewSizeInPercent)
+                    If File.Exists(previewFile) Then
+                        .WriteAttributeString("preview", previewUrl)
                     End If
                 End If
 
@@ -450,15 +450,15 @@ Class IVPPro
                 If p.NoOfHotspots > 0 Then
                     For i = 0 To p.NoOfHotspots - 1
                         If p.GetHotspot(i).UseDefaultImage = False Then
-                            bg = p.GetHotspot(i).HSImage.BaseImg
-                            sPreview = p.GetHotspot(i).HSImage.BaseColorHex
+                            sHSImage = p.GetHotspot(i).HSImage.BaseImg
+                            sHSColor = p.GetHotspot(i).HSImage.BaseColorHex
                         Else
-                            bg = p.Parent.HotspotImageDefault.BaseImg
-                            sPreview = p.Parent.HotspotImageDefault.BaseColorHex
+                            sHSImage = p.Parent.HotspotImageDefault.BaseImg
+                            sHSColor = p.Parent.HotspotImageDefault.BaseColorHex
                         End If
                         ' A missing hotspot image stops the whole pano. The writer is closed first
                         ' so that the partly written file is released.
-                        If File.Exists(Path.Combine(p.Parent.Settings.General.Basedir, bg)) = False Then
+                        If File.Exists(Path.Combine(p.Parent.Settings.General.Basedir, sHSImage)) = False Then
                             frmJATCMain.ReportLog.ShowError("You did not specified a hotspot image.Please go to the settings dialog and define your defaults for IVP.")
                             xmlWriter.Close()
                             Return False
@@ -467,30 +467,30 @@ Class IVPPro
                         'the size will be used, not position.
                         Dim bmpHSIcon As Bitmap
 
-                        bmpHSIcon = New Bitmap(Path.Combine(p.Parent.Settings.General.Basedir, bg))
-                        shapeHS = bmpHSIcon.Size
+                        bmpHSIcon = New Bitmap(Path.Combine(p.Parent.Settings.General.Basedir, sHSImage))
+                        sizeHSIcon = bmpHSIcon.Size
                         bmpHSIcon.Dispose()
                         ' This is the same scaling as the map: a 32 px icon on a 3600 px wide pano
                         ' gives 3.2.
-                        uwidth.Width = shapeHS.Width * (360 / p.ImgSize.Width)
-                        uwidth.Height = shapeHS.Height * (360 / p.ImgSize.Width)
+                        sizeHSDeg.Width = sizeHSIcon.Width * (360 / p.ImgSize.Width)
+                        sizeHSDeg.Height = sizeHSIcon.Height * (360 / p.ImgSize.Width)
                         ' A shape with exactly one point becomes a point hotspot. Anything else,
                         ' including an empty shape, is written as a polygon.
                         If p.GetHotspot(i).Shape.Count = 1 Then
 
                             .WriteStartElement("hotspotPoint")
                             .WriteAttributeString("id", p.GetHotspot(i).LfdNr)
-                            .WriteAttributeString("color", sPreview)
+                            .WriteAttributeString("color", sHSColor)
                             .WriteAttributeString("visible", "true")
                             .WriteAttributeString("display", "true")
                             Dim pt As PointF = p.GetHotspot(i).ShapeDEG(0)
                             ' Pan is negated to match the viewer's direction and shifted by half
                             ' the scaled icon. pt.X 100 with width 3.2 gives -98.4, and tilt
                             ' becomes pt.Y + 1.6. Size stays in pixels.
-                            .WriteAttributeString("pan", (-1 * (pt.X - uwidth.Width / 2.0)).ToString("0.0", nfi))
-                            .WriteAttributeString("tilt", (pt.Y + uwidth.Height / 2.0).ToString("0.0", nfi))
-                            .WriteAttributeString("size", shapeHS.Width)
-                            .WriteAttributeString("image", bg)
+                            .WriteAttributeString("pan", (-1 * (pt.X - sizeHSDeg.Width / 2.0)).ToString("0.0", nfi))
+                            .WriteAttributeString("tilt", (pt.Y + sizeHSDeg.Height / 2.0).ToString("0.0", nfi))
+                            .WriteAttributeString("size", sizeHSIcon.Width)
+                            .WriteAttributeString("image", sHSImage)
                             If p.GetHotspot(i).Titel <> "" Then
                                 .WriteElementString("text", p.GetHotspot(i).Titel)
                             End If
@@ -512,7 +512,7 @@ Class IVPPro
                         Else
                             .WriteStartElement("hotspotPolygonal")
                             .WriteAttributeString("id", p.GetHotspot(i).LfdNr)
-                            .WriteAttributeString("color", sPreview)
+                            .WriteAttributeString("color", sHSColor)
                             .WriteAttributeString("visible", "true")
                             .WriteAttributeString("display", "true")
 

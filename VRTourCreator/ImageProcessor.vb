@@ -395,7 +395,7 @@ Public Class ImageProcessor
 
     ''' <summary>
     ''' Returns the degree X of the leftmost point and the degree Y of the topmost point, so the
-    ''' top-left corner of the polygon's bounding box, not its centre.
+    ''' top-left corner of the polygon's bounding box.
     ''' </summary>
     Function WriteMaskImageFPP(pPointsDEG As PointF(), sFN As String, w As Integer, h As Integer, bTransp As Boolean, Optional bWriteOLImage As Boolean = False) As PointF
         'gibt XY zurück des polygons aus den mittelpunkt des bildes
@@ -405,14 +405,14 @@ Public Class ImageProcessor
         Dim i As Integer
         Dim pPointsXY As Point()
         Dim penOL As Pen
-        Dim pPointCenter As PointF
+        Dim pPointTopLeft As PointF
         Dim xMin, yMin, xMax, yMax As Integer
 
         Try
             frmJATCMain.ReportLog.Append("Writing hitarea mask to file: " & sFN)
             ReDim pPointsXY(pPointsDEG.GetLength(0) - 1)
 
-            pPointCenter = New PointF
+            pPointTopLeft = New PointF
 
             ' 35000 is a starting minimum, so pixel coordinates must stay below it. An empty point
             ' list leaves the width at 0 - 35000, Bitmap throws, and the method returns an empty
@@ -429,14 +429,14 @@ Public Class ImageProcessor
                 'punkten mit xMin xMx suchen und den zugehörige x-grad PointX speichern
                 If pPointsXY(i).X < xMin Then
                     xMin = pPointsXY(i).X
-                    pPointCenter.X = pPointsDEG(i).X
+                    pPointTopLeft.X = pPointsDEG(i).X
                 End If
                 If pPointsXY(i).X > xMax Then xMax = pPointsXY(i).X
 
                 If pPointsXY(i).Y < yMin Then
                     yMin = pPointsXY(i).Y
                     'PointY speichern
-                    pPointCenter.Y = pPointsDEG(i).Y
+                    pPointTopLeft.Y = pPointsDEG(i).Y
                 End If
 
                 If pPointsXY(i).Y > yMax Then yMax = pPointsXY(i).Y
@@ -473,7 +473,7 @@ Public Class ImageProcessor
             Return Nothing
         End Try
 
-        Return pPointCenter
+        Return pPointTopLeft
 
     End Function
 

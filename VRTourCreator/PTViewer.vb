@@ -9,7 +9,7 @@ Class PTViewer
     ''' </summary>
     Public Shared Function WriteMainHTML(ByVal t As Tour_2, ByVal pName As String, Optional ByVal curPano As String = "", Optional ByVal w As String = "", Optional ByVal h As String = "") As Boolean
         Dim sHTMLFile As String
-        Dim p As Pano_2, bSingleWindow As Boolean, psw As System.IO.StreamWriter
+        Dim p As Pano_2, bWriteAllPanos As Boolean, psw As System.IO.StreamWriter
 
         Try
             'Create a streamwriter stream to write the main html file
@@ -37,12 +37,12 @@ Class PTViewer
             If curPano <> "" Then
                 'Check if we want to create a single window html-file
                 'if so, write out only the current pano
-                bSingleWindow = False
+                bWriteAllPanos = False
                 ' p is used only in this single-scene branch. When no scene ID is given,
-                ' bSingleWindow is True and all maps and scenes are written.
+                ' bWriteAllPanos is True and all maps and scenes are written.
                 p = t.GetPano(curPano)
             Else
-                bSingleWindow = True
+                bWriteAllPanos = True
             End If
             psw = New System.IO.StreamWriter(sHTMLFile)
             psw.WriteLine("<!DOCTYPE HTML PUBLIC ""-//W3C//DTD HTML 4.01 Transitional//EN"">")
@@ -54,8 +54,7 @@ Class PTViewer
             psw.WriteLine(" ")
             psw.WriteLine("<APPLET  archive=ptviewer.jar  code=ptviewer.class width=" & w.ToString & " height=" & h.ToString & ">")
             'preload all panoramas, but not maps
-            If bSingleWindow Then
-                Dim noRealScenes As Integer = 0
+            If bWriteAllPanos Then
                 Dim scene2read As String = ""
                 ' Lists the image files of all non-map scenes in tour order, comma-separated, e.g.
                 ' "a.jpg,b.jpg". Maps are not preloaded, and with no scenes the value is empty.
@@ -80,7 +79,7 @@ Class PTViewer
             psw.WriteLine("<param name=barcolor    value=""587092"">")
 
             'first write all maps as frameobjects
-            If bSingleWindow Then
+            If bWriteAllPanos Then
                 Dim iPano As Integer = 0
                 ' Non-map scenes are numbered 0, 1, 2 ... in tour order, skipping maps: map, A, B
                 ' gives A=0, B=1. The pano parameter names and the newPanoFromList links written
@@ -189,11 +188,10 @@ Class PTViewer
     ''' closes only on the last line, so all the {...} entries in between form one attribute value.
     ''' </summary>
     Public Shared Sub WriteScene(ByRef pSW As System.IO.StreamWriter, ByVal p As Pano_2)
-        Dim hotspotID As Integer, imgProcessor As ImageProcessor
+        Dim hotspotID As Integer
 
         Try
             frmJATCMain.ReportLog.Append("Writing scene: " & p.ID)
-            imgProcessor = New ImageProcessor
             pSW.WriteLine("<!-- pano_" & p.ID & "-->")
             'write image data for the current pano
             pSW.WriteLine("<PARAM name=pano" & p.PanoID.ToString & "   value=""{file= " & p.ImageFile & "}")

@@ -267,7 +267,7 @@ Public Class SPIV
         ' We loop twice: Once to write map, once to write scenes
 
         Dim p As Pano_2
-        Dim bWriteOnlyOnePano As Boolean
+        Dim bWriteAllPanos As Boolean
 
         Try
 
@@ -276,14 +276,12 @@ Public Class SPIV
 
             ' if we want to write only one pano, catch it now:
             If curPano <> "" Then
-                ' False selects the single-pano branches below; the loops over all panos run only
-                ' when curPano is empty.
-                bWriteOnlyOnePano = False
+                bWriteAllPanos = False
                 ' If curPano names no pano, p stays Nothing and the first p.IsMap below throws,
                 ' which the Catch at the end logs.
                 p = t.GetPano(curPano)
             Else
-                bWriteOnlyOnePano = True
+                bWriteAllPanos = True
             End If
 
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("ISO-8859-1")
@@ -362,7 +360,7 @@ Public Class SPIV
 
                 ' BEGIN PANO LOOP!!
                 ' WRITE MAP ONLY
-                If bWriteOnlyOnePano Then
+                If bWriteAllPanos Then
                     ' Maps go in a first pass and scenes in a second, so every map group comes
                     ' before every scene whatever the pano order.
                     For lfdNr As Integer = 0 To t.NoOfPanos - 1
@@ -380,7 +378,7 @@ Public Class SPIV
                 .WriteEndElement()
 
                 ' WRITE SCENES
-                If bWriteOnlyOnePano Then
+                If bWriteAllPanos Then
                     For lfdNr As Integer = 0 To t.NoOfPanos - 1
                         If Not t.GetPanoAt(lfdNr).IsMap Then
                             WriteScene(objXMLTextWriter, t.GetPanoAt(lfdNr))
@@ -653,7 +651,6 @@ Public Class SPIV
 
         With pXMLObj
             'write hotspots - some variables first
-            Dim PolyMask As Boolean = False
             Dim lfdNr As Integer
 
             For lfdNr = 0 To p.NoOfHotspots - 1
@@ -870,7 +867,6 @@ Public Class SPIV
                             End If
                             .WriteEndElement() ' action
                         ElseIf p.GetHotspot(lfdNr).Action = Hotspot_2.HotspotAction.showmap Then
-                            Dim sMapTarget As String = p.GetHotspot(lfdNr).LinkedPano
                             .WriteComment("  show map ")
                             .WriteStartElement("action")
                             .WriteAttributeString("event", "release")
@@ -1192,7 +1188,6 @@ Public Class SPIV
     ''' </summary>
     Public Shared Sub WriteCap(ByRef pXMLObj As XmlTextWriter, ByVal pPano As Pano_2, Optional ByVal pFlatImage As FlatImage = Nothing)
         Dim pLinkSceneID As String
-        Dim pMapSceneID As String
         Dim pUrl As String
 
         Try
@@ -1242,7 +1237,6 @@ Public Class SPIV
                     End If
                     .WriteEndElement()
                 ElseIf pFlatImage.Action = FlatImage.LinkAction.showmap Then
-                    pMapSceneID = pFlatImage.LinkedPano
                     .WriteComment("  show map ")
                     .WriteStartElement("action")
                     .WriteAttributeString("event", "release")

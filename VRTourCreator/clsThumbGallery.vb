@@ -33,7 +33,6 @@ Public Class clsThumbGallery
             thumbGalleryFile = System.IO.Path.Combine(m_Tour.Settings.General.Basedir, "ThumbGallery.xml")
             frmJATCMain.ReportLog.Append("Writing thumb gallery xml file to: " & thumbGalleryFile)
 
-            Dim xmlFile As String = thumbGalleryFile
             Dim xmlSettings As New System.Xml.XmlWriterSettings
             xmlSettings.CloseOutput = True
             xmlSettings.NewLineOnAttributes = False
@@ -46,7 +45,7 @@ Public Class clsThumbGallery
 
             ' Using disposes the writer. With CloseOutput set to True, this also closes the
             ' file stream, so the file is not left locked.
-            Using xmlW As System.Xml.XmlWriter = System.Xml.XmlWriter.Create(xmlFile, xmlSettings)
+            Using xmlW As System.Xml.XmlWriter = System.Xml.XmlWriter.Create(thumbGalleryFile, xmlSettings)
                 With xmlW
                     .WriteStartDocument()
                     .WriteStartElement("thumbgallery")
@@ -92,7 +91,7 @@ Public Class clsThumbGallery
 
                     'for each pano write the thumb image (maps are excluded automatically!)
                     For i = 0 To m_Tour.NoOfPanos - 1
-                        p = CType(m_Tour.GetPanoAt(i), Pano_2)
+                        p = m_Tour.GetPanoAt(i)
 
                         ' Maps get no thumb, so the number of thumbs can be lower than
                         ' NoOfPanos.
