@@ -560,11 +560,9 @@ End Class
     End Property
     Public ReadOnly Property Clone() As HSImage
         Get
-            Dim Copy As New HSImage
             ' A shallow copy is enough here. Every field is a String, a Boolean or a Color
             ' structure, so changing the copy's properties never changes the original.
-            Copy = CType(Me.MemberwiseClone(), HSImage)
-            Return Copy
+            Return CType(Me.MemberwiseClone(), HSImage)
         End Get
     End Property
 #Region " Core "

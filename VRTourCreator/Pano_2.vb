@@ -406,8 +406,7 @@ Public Class Pano_2
                 ' Only the file name part is returned. Any failure, such as a missing parent tour,
                 ' gives "".
                 Dim FullFN As String = System.IO.Path.Combine(m_Parent.Settings.General.Basedir, m_Dateiname)
-                Dim PictureFilename As String = System.IO.Path.GetFileName(FullFN)
-                Return PictureFilename
+                Return System.IO.Path.GetFileName(FullFN)
             Catch ex As Exception
                 Return ""
             End Try
@@ -513,15 +512,15 @@ Public Class Pano_2
     End Property
     Public ReadOnly Property NoOfSoundHotspots() As Integer
         Get
-            Dim i1, k2 As Integer
-            k2 = 0
-            For i1 = 0 To m_Hotspots.Count - 1
+            Dim i, iCount As Integer
+            iCount = 0
+            For i = 0 To m_Hotspots.Count - 1
                 ' HasSound is resolved late-bound on each ArrayList element.
-                If m_Hotspots(i1).HasSound Then
-                    k2 += 1
+                If m_Hotspots(i).HasSound Then
+                    iCount += 1
                 End If
-            Next i1
-            Return k2
+            Next i
+            Return iCount
         End Get
     End Property
     Public ReadOnly Property Parent() As Tour_2
@@ -585,7 +584,7 @@ Public Class Pano_2
             Try
                 For i As Integer = 0 To Parent.GetMap.NoOfHotspots - 1
                     If Parent.GetMap.GetHotspot(i).LinkedPano = Me.ID Then
-                        p = CType(Parent.GetMap.GetHotspot(i).Shape(CType(0, Byte)), Point)
+                        p = CType(Parent.GetMap.GetHotspot(i).Shape(0), Point)
                         ' Flips Y so it grows upward. With a map height of 1000, a point at y=200
                         ' becomes 800. This fits Bearing, where +Y is 0°.
                         p.Y = Parent.GetMap.ImgSize.Height - p.Y
@@ -679,7 +678,7 @@ Public Class Pano_2
     ''' </summary>
     Public Sub New(ByVal relFn As String, ByRef pTour As Tour_2)
         Dim Img As Bitmap
-        Dim blnSelectionMade As Boolean = False
+        Dim blnIDIsUnique As Boolean = False
         Dim i As Integer
         m_Dateiname = relFn
         m_FlatImage = Nothing
@@ -718,14 +717,14 @@ Public Class Pano_2
             ' "aHall_1", then "aaHall_1". The Do loop ends only when the For loop completes
             ' without an Exit For.
             If pTour.NoOfPanos > 0 Then
-                Do While Not blnSelectionMade
+                Do While Not blnIDIsUnique
                     For i = 0 To pTour.NoOfPanos - 1
                         If pTour.GetPanoAt(i).ID = newPanoID Then
                             newPanoID = "a" & newPanoID
-                            blnSelectionMade = False
+                            blnIDIsUnique = False
                             Exit For
                         Else
-                            blnSelectionMade = True
+                            blnIDIsUnique = True
                         End If
                     Next i
                 Loop
@@ -740,7 +739,7 @@ Public Class Pano_2
             ' Wide images count as cylinders. 8000x2000 (ratio 4.0) becomes a cylinder with VFOV
             ' 170, and 8000x4000 (ratio 2.0) becomes a sphere with VFOV 180. A zero height makes
             ' the ratio infinite or NaN; infinity picks cylinder and NaN picks sphere.
-            If (CType(m_ImgSize.Width, Double) / CType(m_ImgSize.Height, Double)) > 2.1 Then
+            If (m_ImgSize.Width / m_ImgSize.Height) > 2.1 Then
                 m_ProjectionType = ProjectionType.panoCylinder
                 m_VFOV = "170"
             Else

@@ -15,15 +15,15 @@ Public Class frmSettingsGeneral
             chkShowHotspots.Checked = frmJATCMain.MyTour.Settings.General.ShowHotspotPermanent
 
             'path of jatc.chm help file
-            Dim strWeb As String
+            Dim strHelpFile As String
 
             'compiling help file path
-            Dim strTemp2 As String = Application.StartupPath.ToString
+            Dim strStartupPath As String = Application.StartupPath.ToString
             ' The help file is expected next to the executable.
-            strWeb = strTemp2 + "\jatc.chm"
+            strHelpFile = strStartupPath + "\jatc.chm"
 
             'set HelpProvider
-            helpProvider1.HelpNamespace = strWeb
+            helpProvider1.HelpNamespace = strHelpFile
             helpProvider1.SetHelpNavigator(Me, HelpNavigator.TopicId)
             ' With TopicId navigation, the keyword is read as a topic id in the help file.
             helpProvider1.SetHelpKeyword(Me, "220")

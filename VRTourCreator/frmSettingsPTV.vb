@@ -133,12 +133,12 @@ Public Partial Class frmSettingsPTV
                     Exit Sub
                 End If
                 Dim filePath As String = openFileDialog1.FileName.Remove(0, frmJATCMain.MyTour.Settings.General.Basedir.TrimEnd("\"c, "/"c).Length + 1)
-                Dim HSPanoTextbox As String = sender.Name
+                Dim targetTextbox As String = sender.Name
                 ' The target textbox is found by swapping "btn" for "txt" in the button's name
                 ' (btnMapHSImage -> txtMapHSImage), so paired controls must keep matching names.
                 ' The search is recursive because the textboxes sit inside groupBox1. If no
                 ' control matches, indexing the empty result throws and the error is logged.
-                Me.Controls.Find(HSPanoTextbox.Replace("btn", "txt"), True)(0).Text = filePath.Replace("\", "/")
+                Me.Controls.Find(targetTextbox.Replace("btn", "txt"), True)(0).Text = filePath.Replace("\", "/")
             End If
         Catch ex As Exception
             frmJATCMain.ReportLog.ShowError(ex.Message & ControlChars.NewLine & ex.StackTrace.ToString)

@@ -240,7 +240,7 @@ Public Class ctrlPanoDisplay
             If m_Pano Is Nothing Then Exit Sub
             Dim x As Integer
             For x = 0 To m_Pano.NoOfHotspots - 1
-                Dim hs As ArrayList = New ArrayList
+                Dim hs As ArrayList
                 Dim i As Integer
                 ' The pen width grows by one per 1000 image pixels, with a minimum of 2. The
                 ' circle radius is ten times that. Example: width 8000 gives w 8 and r 80.
