@@ -365,9 +365,8 @@ Partial Public Class frmJATCMain
                 '/* Getting radius in degree*/
                 Dim EdgePointDeg As PointF = ctrlPanoDisplay.XY2Deg(CoordsAtMouseUpEvent, CtrlPanoDisplay.ImageSize, CtrlPanoDisplay.VFOV, "SPIV")
                 Dim Middlepoint As PointF = ctrlPanoDisplay.XY2Deg(CoordsCenter, CtrlPanoDisplay.ImageSize, CtrlPanoDisplay.VFOV, "SPIV")
-                ' The distance between the two degree points, rounded by
-                ' CInt. For example, centre (10,5) and edge (13,9) give sqrt(9+16) = 5, which the
-                ' minimum below raises to 6.
+                ' The distance between the two degree points, rounded by CInt. For example, centre
+                ' (10,5) and edge (13,9) give sqrt(9+16) = 5, which the minimum below raises to 6.
                 Dim RadiusDeg As Integer = CInt(Math.Sqrt((Middlepoint.X - EdgePointDeg.X) ^ 2 + (Middlepoint.Y - EdgePointDeg.Y) ^ 2))
 
                 '/* Minimal radius for point */
